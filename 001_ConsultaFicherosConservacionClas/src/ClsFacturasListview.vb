@@ -1,0 +1,6 @@
+''' <summary>
+''' Clase que se va añadiendo al listview para visualizar las facturas al usuario
+''' </summary>
+Public Class ClsFacturasListview
+
+End Class

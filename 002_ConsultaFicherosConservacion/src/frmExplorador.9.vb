@@ -1,0 +1,206 @@
+Imports ConsultaFicherosConservacionClases
+Imports ConsultaFicherosConservacionClases.Busquedas
+Imports GdPicture9
+Imports System.Windows.Forms.VisualStyles.VisualStyleElement.CreditsLink
+Imports GdPicture9.VectorDrawing
+Imports GdPicture9.Test
+Partial Public Class FrmExplorador
+    Inherits System.Windows.Forms.Form
+
+#Region "Constantes y Enumerados"
+    ''' <summary>
+    ''' The data is stored under the current user's hive, so each Windows user keeps their own last
+    ''' location.
+    ''' </summary>
+    Private Const _ClaveUltimaUsada As String = "HKEY_CURRENT_USER\Software\DorvalixConsulta\Configuraciones"
+    Private Const _ClaveDatoUltimaUsada As String = "UltimaUrlUsada"
+
+#End Region
+
+    ''' <summary>
+    ''' Re-evaluates the navigation buttons on every page change, using the viewer's current page
+    ''' and page count.
+    ''' </summary>
+    Private Sub GdViewer_PageChanged() Handles GdViewer.PageChanged
+        Call BotonesPDF(BtnPrimera, BtnAnterior, BtnSiguiente, BtnUlt, GdViewer.CurrentPage, GdViewer.PageCount)
+    End Sub
+
+    Private Function SetUltimaRutaUsada(ByVal valor As String) As String
+        My.Computer.Registry.SetValue(_ClaveUltimaUsada, _ClaveDatoUltimaUsada, valor)
+    End Function
+
+    ''' <summary>
+    ''' Returns "" when the value is missing, but Nothing when the key itself does not exist yet.
+    ''' </summary>
+    Private Function GetUltimaRutaUsada() As String
+        Return My.Computer.Registry.GetValue(_ClaveUltimaUsada, _ClaveDatoUltimaUsada, "")
+    End Function
+
+#Region "Seleccionar o deseleccionar"
+    Private Sub BtnSelAdj_Click(sender As Object, e As EventArgs) Handles BtnSelAdj.Click
+        SeleccionarTodosAdjuntos()
+    End Sub
+
+    Private Sub BtnNotSelAdj_Click(sender As Object, e As EventArgs) Handles BtnNotSelAdj.Click
+        DeseleccionarTodosAdjuntos()
+    End Sub
+#End Region
+
+#Region " Añadir o quitar de Seleccionados"
+
+    Private Sub BtnSelTodosQuitar_Click_1(sender As Object, e As EventArgs) Handles BtnSelTodosQuitar.Click
+        SeleccionarTodosQuitar()
+    End Sub
+
+    Private Sub BtnDesSelTodosQuitar_Click_1(sender As Object, e As EventArgs) Handles BtnDesSelTodosQuitar.Click
+        DeseleccionarTodosQuitar()
+    End Sub
+    Private Sub BtnQuitarSeleccion_Click(sender As Object, e As EventArgs) Handles BtnQuitarSeleccion.Click
+        QuitarSeleccion()
+        Mensaje(String.Empty, String.Empty, String.Empty)
+    End Sub
+#End Region
+#Region "Funciones del Visor GdViewer"
+    Private Sub GdViewer_Load_1(sender As Object, e As EventArgs) Handles GdViewer.Load
+
+    End Sub
+
+    Private Sub tabOpciones_Paint(sender As Object, e As PaintEventArgs) Handles tabOpciones.Paint
+
+    End Sub
+
+    Private Sub GdViewer_MouseMove(sender As Object, e As MouseEventArgs) Handles GdViewer.MouseMove
+
+    End Sub
+
+    ''' <summary>
+    ''' Zoom is applied only when _intZoom is 1. It is then reset to 0, so the next mouse release
+    ''' does not zoom again.
+    ''' </summary>
+    Private Sub GdViewer_MouseUp(sender As Object, e As MouseEventArgs) Handles GdViewer.MouseUp
+
+        Select Case _intZoom
+            Case 0
+                _intZoom = 0
+
+            Case 1L
+                ' Zooms to the area just selected, then puts the viewer back into area selection
+                ' for the next zoom.
+                Me.GdViewer.ZoomRect()
+                Me.GdViewer.MouseMode() = GdPicture9.ViewerMouseMode.MouseModeAreaSelection
+                _intZoom = 0
+        End Select
+
+    End Sub
+#End Region
+
+#Region "Enumerados y funciones"
+
+#Region "FuncionesGdViewer"
+    Enum FuncionesGdViewer
+        ZoomIn
+        ZoomOut
+        Puntero
+        Grabar
+        Imprimir
+        Enviar
+        Primera
+        Anterior
+        Siguiente
+        Ultima
+        Total
+        SetZoomFitViewer
+        SetZoomFitControl
+        Alto
+        Ancho
+        Girar
+        RotarDerecha
+        RotarIzquierda
+        Mano
+        Area
+        Menos
+        Max
+    End Enum
+#End Region
+
+#Region "Ordenar"
+    ''' <summary>
+    ''' Sorts ListView rows by one column. Each pair is compared as dates if both texts parse,
+    ''' otherwise as numbers if both are numeric, otherwise as text.
+    ''' </summary>
+    Public Class ListViewItemComparer
+        Implements IComparer
+
+        Private Col As Integer
+        Private Order As System.Data.SqlClient.SortOrder
+
+        Public Sub New()
+            Col = 0
+            Order = System.Data.SqlClient.SortOrder.Ascending
+        End Sub
+
+        Public Sub New(ByVal column As Integer, order As System.Data.SqlClient.SortOrder)
+            Col = column
+            Me.Order = order
+        End Sub
+
+        Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+            Dim returnVal As Integer = -1
+            Try
+                Dim firstDateTime As DateTime = DateTime.Parse(CType(x, ListViewItem).SubItems(Col).Text)
+                Dim secondDateTime As DateTime = DateTime.Parse(CType(y, ListViewItem).SubItems(Col).Text)
+                returnVal = DateTime.Compare(firstDateTime, secondDateTime)
+                Exit Try
+            Catch
+                If IsNumeric(CType(x, ListViewItem).SubItems(Col).Text) And IsNumeric(CType(y, ListViewItem).SubItems(Col).Text) Then
+                    ' Compares by value, so 9 sorts before 10, where text comparison would put 10
+                    ' first.
+                    returnVal = Val(CType(x, ListViewItem).SubItems(Col).Text).CompareTo(Val(CType(y, ListViewItem).SubItems(Col).Text))
+                Else
+                    returnVal = [String].Compare(CType(x, ListViewItem).SubItems(Col).Text, CType(y, ListViewItem).SubItems(Col).Text)
+                End If
+            End Try
+
+            ' Descending only flips the sign, so the same date, number and text rules apply in
+            ' both directions.
+            If Order = System.Data.SqlClient.SortOrder.Descending Then
+                returnVal *= -1
+            End If
+
+
+            Return returnVal
+        End Function
+    End Class
+#End Region
+
+#Region "TiposListView"
+    Enum TipoListView
+        Factura
+        Fichero
+        Adjuntos
+    End Enum
+#End Region
+#Region "TiposFichero"
+    ''' <summary>
+    ''' Fixed values keep each member's integer form stable if members are reordered.
+    ''' </summary>
+    Enum TipoFichero
+        pdf = 0
+        xml = 1
+        html = 2
+    End Enum
+#End Region
+#Region "EstadosInterfaz"
+    Enum EstadosInterfaz
+        SinRegistrar
+        Registrado
+        BusquedaOn
+        BusquedaOff
+        Activo
+        Inicializar
+    End Enum
+
+#End Region
+#End Region
+
+End Class
