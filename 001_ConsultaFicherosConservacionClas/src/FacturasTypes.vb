@@ -1175,3 +1175,88 @@ Public Class FacturasFacturaMonedaFechaCambio
     End Property
 End Class
 #End Region
+
+''' <summary>
+''' Root element of LibroRegistro.xml: the issuer and one Factura element per invoice.
+''' </summary>
+<Serializable(), _
+ GeneratedCodeAttribute("xsd", "4.6.1055.0"), _
+ DebuggerStepThrough(), _
+ DesignerCategoryAttribute("code"), _
+ XmlTypeAttribute(AnonymousType:=True), _
+ XmlRootAttribute([Namespace]:="", IsNullable:=False)> _
+Public Class Facturas
+    Private emisorField As FacturasEmisor
+    Private facturaField() As FacturasFactura
+
+    Public Property Emisor() As FacturasEmisor
+        Get
+            Return Me.emisorField
+        End Get
+        Set(ByVal Value As FacturasEmisor)
+            Me.emisorField = Value
+        End Set
+    End Property
+
+    <System.Xml.Serialization.XmlElementAttribute("Factura")> _
+    Public Property Factura() As FacturasFactura()
+        Get
+            Return Me.facturaField
+        End Get
+        Set(ByVal Value As FacturasFactura())
+            Me.facturaField = Value
+        End Set
+    End Property
+End Class
+
+''' <summary>
+''' Inline type of IRPF: class, rate and quota of the withholding.
+''' </summary>
+<Serializable(), _
+ GeneratedCodeAttribute("xsd", "4.6.1055.0"), _
+ DebuggerStepThrough(), _
+ DesignerCategoryAttribute("code"), _
+ XmlTypeAttribute(AnonymousType:=True)> _
+Public Class FacturasFacturaIRPF
+    Private claseField As String
+    Private tipoField As String
+    Private cuotaField As Decimal
+
+    Public Property Clase() As String
+        Get
+            Return Me.claseField
+        End Get
+        Set(ByVal Value As String)
+            Me.claseField = Value
+        End Set
+    End Property
+
+    Public Property Tipo() As String
+        Get
+            Return Me.tipoField
+        End Get
+        Set(ByVal Value As String)
+            Me.tipoField = Value
+        End Set
+    End Property
+
+    Public Property Cuota() As Decimal
+        Get
+            Return Me.cuotaField
+        End Get
+        Set(ByVal Value As Decimal)
+            Me.cuotaField = Value
+        End Set
+    End Property
+End Class
+
+''' <summary>
+''' Inline type of Cuentas. Nothing reads its content.
+''' </summary>
+<Serializable(), _
+ GeneratedCodeAttribute("xsd", "4.6.1055.0"), _
+ DebuggerStepThrough(), _
+ DesignerCategoryAttribute("code"), _
+ XmlTypeAttribute(AnonymousType:=True)> _
+Public Class FacturasFacturaCuentas
+End Class

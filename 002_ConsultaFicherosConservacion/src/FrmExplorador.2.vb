@@ -160,20 +160,20 @@ Partial Public Class FrmExplorador
 
             Application.DoEvents()
             ClsLog = New ClsNotificaciones
-            _translator = New Translator
-            _translator.SetIdioma = Translator.Idioma.Castellano
+            _translator = New ClsLg
+            _translator.SetIdioma = ClsLg.Idioma.Español
 
             LogFicherosErrores = New ClsNotificaciones
             ClsProceso = New ClsProceso
             ClsDirectorios = New ClsDirectorios
             LogFicherosOk = New ClsNotificaciones
             LogFicherosErrores = New ClsNotificaciones
-            ClsLog.FormatoSalida = ClsNotificaciones.TipoSalida.Detalle
-            LogFicherosOk.FormatoSalida = ClsNotificaciones.TipoSalida.Resumen
-            LogFicherosErrores.FormatoSalida = ClsNotificaciones.TipoSalida.Resumen
+            ClsLog.FormatoSalida = ClsNotificaciones.TipoSalida.Edas
+            LogFicherosOk.FormatoSalida = ClsNotificaciones.TipoSalida.Normal
+            LogFicherosErrores.FormatoSalida = ClsNotificaciones.TipoSalida.Normal
             ClsLog.MostrarErrores = True
             ' ===========================================================================================================================
-            ClsLog.Notificacion(_translator.Traduce(Translator.LabelKey.Inicio_de_Componente))
+            ClsLog.Notificacion(_translator.Traduce(ClsLg.V._ClsLogMsg_NuevaInstancia))
 
             MantenimientoDirectorio()
             ClsLog.Notificacion("Mantenimiento directorio", True)
@@ -190,11 +190,11 @@ Partial Public Class FrmExplorador
             ' Shuts down only when the viewer copy is absent and EnEjecucion() returns False.
             If Not (File.Exists(destino) Or EnEjecucion()) Then
                 If Not File.Exists(destino) Then
-                    MsgBox(_translator.Traduce(Translator.LabelKey.Adaptacion_DWG_no_aplicada__A03), MsgBoxStyle.Critical)
+                    MsgBox(_translator.Traduce(ClsLg.V._Error_NoExisteVisor), MsgBoxStyle.Critical)
                 End If
 
                 If EnEjecucion() Then
-                    MsgBox(_translator.Traduce(Translator.LabelKey.Aplicacion_en_ejecucion), MsgBoxStyle.OkOnly)
+                    MsgBox(_translator.Traduce(ClsLg.V._Msg_InstanciaEnEjecucion), MsgBoxStyle.OkOnly)
                 End If
                 Me.Hide()
                 Me.Close()
@@ -232,7 +232,7 @@ Partial Public Class FrmExplorador
                 If Not EjecutarConsultar("SqlLocalDB.exe", "info MSSQLLocalDB", "nombre:", "") Then
                     'Comprobar que se encuentra instalado sql localDB
                     Dim resp As MsgBoxResult
-                    Dim msgText As String = _translator.Traduce(Translator.LabelKey.Es_necesario_instalar_Sql_LocalDB_Desea_instalar)
+                    Dim msgText As String = _translator.Traduce(ClsLg.V._Msg_SeRequiereUnComplemento)
                     resp = MsgBox(msgText, MsgBoxStyle.Information Or MsgBoxStyle.YesNo)
                     If resp = MsgBoxResult.No Then
                         Me.Hide()
@@ -298,7 +298,64 @@ Partial Public Class FrmExplorador
 
     End Sub
 
-    Private Sub FrmExplorador_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    ''' <summary>
+    ''' Another instance of the program is running.
+    ''' </summary>
+    Private Function EnEjecucion() As Boolean
+        Return Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length > 1
+    End Function
+
+    ''' <summary>
+    ''' Runs a program, reads its output and says whether it contains the text searched for,
+    ''' whatever its case. A program that cannot be run gives False.
+    ''' </summary>
+    Private Function EjecutarConsultar(ByVal Programa As String, ByVal Argumentos As String, ByVal Buscar As String, ByVal Directorio As String) As Boolean
+        Try
+            Dim Inicio As New ProcessStartInfo(Programa, Argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True}
+            If Len(Directorio) > 0 Then Inicio.WorkingDirectory = Directorio
+            Using Proceso As Process = Process.Start(Inicio)
+                Dim Salida As String = Proceso.StandardOutput.ReadToEnd()
+                Proceso.WaitForExit()
+                ClsLog.Notificacion(Programa, Argumentos, Salida)
+                Return Salida.IndexOf(Buscar, StringComparison.OrdinalIgnoreCase) >= 0
+            End Using
+        Catch ex As Exception
+            ClsLog.Notificacion(ex.TargetSite.Name, ex.Source, ex.Message)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Runs the SQL Server LocalDB installer shipped beside the program and waits for it; the
+    ''' user accepts its terms in the installer.
+    ''' </summary>
+    Private Sub InstalarSqlLocalDb()
+        Try
+            Dim Instalador As String = Path.Combine(_DirectorioEjecucion, _Config_InstaladorSqlLocalDB)
+            Process.Start("msiexec", "/i """ & Instalador & """").WaitForExit()
+        Catch ex As Exception
+            ClsLog.Notificacion(ex.TargetSite.Name, ex.Source, ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Creates and starts the LocalDB instance the connection targets.
+    ''' </summary>
+    Private Sub CrearInstancia()
+        EjecutarConsultar("SqlLocalDB.exe", "create " & _NombreSqlLocalDB & " -s", _NombreSqlLocalDB, "")
+    End Sub
+
+    ''' <summary>
+    ''' The window cannot be closed while a load runs.
+    ''' </summary>
+    Private Sub FrmExplorador_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
+        If _buscar Then
+            MsgBox(_translator.Traduce(ClsLg.V._Error_NoSePuedeCerrar), MsgBoxStyle.Information)
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub FrmExplorador_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize, SplitContainer1.Resize
         Try
 
             ListViewFormato(LvFacturas, TipoListView.Factura)
@@ -367,7 +424,7 @@ Partial Public Class FrmExplorador
     ''' Handles clicks on both lists. With no focused item, FocusedItem is Nothing and the resulting
     ''' exception is only logged.
     ''' </summary>
-    Private Sub Listview_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LvAdjuntos.Click, LvFacturas.Click
+    Private Sub Listview_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LvAdjuntos.SelectedIndexChanged, LvFacturas.SelectedIndexChanged
         Dim lsv As ListView = sender
         Dim ficheroRuta As String = Nothing
         Dim ficheroTexto As String = Nothing

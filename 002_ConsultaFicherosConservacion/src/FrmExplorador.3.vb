@@ -92,6 +92,11 @@ Partial Public Class FrmExplorador
         End Try
     End Sub
 
+    Private Sub PanelesVisible(ByVal Visible As Boolean)
+        tabOpciones.Visible = Visible
+        tabResultados.Visible = Visible
+    End Sub
+
     Public Sub AccionesInterfaz(sender As Object, e As EventArgs) _
         Handles btnAbrirFicheros.Click, btnLimpiarCamposBusqueda.Click, btnBuscarFacturas.Click, BtnNuevo.Click
         Try
@@ -130,7 +135,7 @@ Partial Public Class FrmExplorador
             EstadoInterfaz(EstadosInterfaz.BusquedaOn)
 
             'Limpiamos la tabla de facturas y establecemos el fichero de base de datos
-            ClsLog.Notificacion(_translator.Traduce(Translator.LabelKey.Limpiar))
+            ClsLog.Notificacion(_translator.Traduce(ClsLg.V._texto_btnLimpiar))
 
             'Cargamos las etiquetas que por defecto vienen en castellano y que tenemos que traducir
             'Lo hacemos desde un modulo global de etiquetas
@@ -270,7 +275,7 @@ Partial Public Class FrmExplorador
             If LogFicherosOk.Cuenta > 0 Or LogFicherosErrores.Cuenta > 0 Then
                 If LogFicherosOk.Cuenta > 0 Then
                     LogFicherosOk.Mensaje.AppendLine()
-                    LogFicherosOk.Mensaje.Append(UCase(_translator.Traduce(Translator.LabelKey.LogOK)))
+                    LogFicherosOk.Mensaje.Append(UCase(_translator.Traduce(ClsLg.V._Msg_Ficheros_ProcesadosCorrectamente)))
                     LogFicherosOk.Mensaje.AppendLine()
                     ' Texto is appended before Reset is called, so it is read before being reset.
                     LogFicherosOk.Mensaje.Append(LogFicherosOk.Texto)
@@ -279,16 +284,16 @@ Partial Public Class FrmExplorador
 
                 If LogFicherosErrores.Cuenta > 0 Then
                     LogFicherosErrores.Mensaje.AppendLine()
-                    LogFicherosErrores.Mensaje.Append(UCase(_translator.Traduce(Translator.LabelKey.LogError)))
+                    LogFicherosErrores.Mensaje.Append(UCase(_translator.Traduce(ClsLg.V._Msg_Ficheros_NoProcesados)))
                     LogFicherosErrores.Mensaje.AppendLine()
                     LogFicherosErrores.Mensaje.Append(LogFicherosErrores.Texto)
                     LogFicherosErrores.Reset()
                 End If
 
                 FrmMensaje = New VentanaMensajes With {
-                    .Titulo = UCase(_translator.Traduce(Translator.LabelKey.Resultado)),
+                    .Titulo = UCase(_translator.Traduce(ClsLg.V._Msg_Ficheros_ResultadoConservacion)),
                     .Mensaje = LogFicherosOk.Mensaje.ToString & LogFicherosErrores.Mensaje.ToString,
-                    .BotonEtiqueta = _translator.Traduce(Translator.LabelKey.BotonVisto)
+                    .BotonEtiqueta = _translator.Traduce(ClsLg.V._Msg_Ventana_BotonCerrar)
                 }
 
                 FrmMensaje.TxtMensaje.DeselectAll()
@@ -315,7 +320,7 @@ Partial Public Class FrmExplorador
 
             'Comprobamos que se han cargado registros y sino salimos
             If ClsTablas.TotalFacturasDb() <= 0 Then
-                MsgBox(_translator.Traduce(Translator.LabelKey.NoExistenFacturas), MsgBoxStyle.Information, _Config_AppTitulo)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_NoHayRegistrosDb), MsgBoxStyle.Information, _Config_AppTitulo)
                 NuevoProceso()
                 Exit Sub
             End If
@@ -325,12 +330,12 @@ Partial Public Class FrmExplorador
             If BuscarYCargar() = True Then
                 ' Tab 1 holds the invoice results and tab 0 the opened files.
                 tabResultados.SelectTab(1)
-                BarraProgreso(0, 0, 0, _translator.Traduce(Translator.LabelKey.FacturasEncontradas) & Space(1) & LvFacturas.Items.Count, "", "")
+                BarraProgreso(0, 0, 0, _translator.Traduce(ClsLg.V._Msg_TotalFacturasEncontrada) & Space(1) & LvFacturas.Items.Count, "", "")
             Else
                 tabResultados.SelectTab(0)
-                BarraProgreso(0, 0, 0, _translator.Traduce(Translator.LabelKey.SinRegistros), "", "")
+                BarraProgreso(0, 0, 0, _translator.Traduce(ClsLg.V._Msg_NoSeHanEncontradoResultados), "", "")
 
-                MsgBox(_translator.Traduce(Translator.LabelKey.SinRegistros), MsgBoxStyle.Information)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_NoSeHanEncontradoResultados), MsgBoxStyle.Information)
             End If
 
             _buscar = False
@@ -458,6 +463,12 @@ Partial Public Class FrmExplorador
             Dim strInicio As String = String.Empty
             Dim CadenaSalida As String = String.Empty
 
+            If LvFacturas.CheckedItems.Count = 0 Then
+                EstadoInterfaz(EstadosInterfaz.BusquedaOff)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeValidarFirma), MsgBoxStyle.Information)
+                Exit Sub
+            End If
+
             'Llamada a la funcion global de validar firmas digitales.
             ClsValidarFirma.ValidarFirmas(LvFacturas, 10, CadenaSalida)
 
@@ -465,7 +476,7 @@ Partial Public Class FrmExplorador
             If Len(Trim(CadenaSalida)) > 0 Then
                 FrmMensaje = New VentanaMensajes With {
                 .Mensaje = vbCrLf & vbCrLf & Space(3) & UCase("Resultado Ficheros Firmados") & CadenaSalida,
-                .Titulo = _translator.Traduce(Translator.LabelKey.ResultadoValidacion)
+                .Titulo = _translator.Traduce(ClsLg.V._Msg_Firma_TituloFirma)
             }
                 FrmMensaje.ShowDialog()
                 FrmMensaje = Nothing

@@ -153,6 +153,7 @@ Partial Public Class FrmExplorador
             'Se comprueba si se ha seleccionado algún registro
             If LvFacturas.CheckedItems.Count = 0 And LvAdjuntos.CheckedItems.Count = 0 Then
                 EstadoInterfaz(EstadosInterfaz.BusquedaOff)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeEnviar), MsgBoxStyle.Information)
                 Return False
             End If
 
@@ -492,7 +493,7 @@ Partial Public Class FrmExplorador
         End If
     End Sub
 
-    Private Sub LvAdjuntos_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub LvAdjuntos_DoubleClick(sender As Object, e As EventArgs) Handles LvAdjuntos.DoubleClick
         Try
             ' SelectedItems(0) throws when nothing is selected, and the catch turns that into a
             ' message. Subitem 2 is the "Ruta" column of the Adjuntos header layout, which stays

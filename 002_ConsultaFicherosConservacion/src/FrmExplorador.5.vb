@@ -27,7 +27,7 @@ Partial Public Class FrmExplorador
 
             If LvFacturas.CheckedItems.Count = 0 Then
                 EstadoInterfaz(EstadosInterfaz.BusquedaOff)
-                MsgBox(_translator.Traduce(Translator.LabelKey.seleccione_facturas), MsgBoxStyle.Information)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeGrabar), MsgBoxStyle.Information)
                 Return False
 
 
@@ -50,9 +50,9 @@ Partial Public Class FrmExplorador
                     ' declined overwrites still count as success, so the success message can
                     ' appear when nothing was copied.
                     If (CopiadoCorrectoAsubcarpetas Or CopiadoCorrectoAlDirAct) Then
-                        MsgBox(_translator.Traduce(Translator.LabelKey.ficheros_copiados), MsgBoxStyle.Information)
+                        MsgBox(_translator.Traduce(ClsLg.V._Msg_ExportacionExportados), MsgBoxStyle.Information)
                     Else
-                        MsgBox(_translator.Traduce(Translator.LabelKey.ficheros_no_copiados), MsgBoxStyle.Information)
+                        MsgBox(_translator.Traduce(ClsLg.V._Msg_NotExportacionExportados), MsgBoxStyle.Information)
                     End If
 
 
@@ -114,7 +114,7 @@ Partial Public Class FrmExplorador
                     If File.Exists(RutaDestino) Then 'compruebo si existe el fichero en el destino para pregutar si sobreescribir
                         ' Answering No keeps the existing destination file and moves on to the
                         ' next item.
-                        If MsgBox(_translator.Traduce(Translator.LabelKey.sobreEscribirFichero) & vbCrLf & RutaOrigen, MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                        If MsgBox(_translator.Traduce(ClsLg.V._Msg_FicheroExisteDestino) & vbCrLf & RutaOrigen, MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                             File.Copy(RutaOrigen, RutaDestino, True)
                             FicherosSobrescritos = True
                         End If

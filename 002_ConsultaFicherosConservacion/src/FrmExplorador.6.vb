@@ -7,14 +7,6 @@ Imports GdPicture.NET.Annotations
 Partial Public Class FrmExplorador
     Inherits Form
 
-#Region "Propiedades privadas"
-    Private Const _Config_LibroNombre As String = "LibroRegistro.xml"
-#End Region
-
-#Region "Propiedades públicas"
-    Public Property Cancelar As Boolean
-#End Region
-
 #Region "Metodos privados"
     Private Shared Function RutaDentroDe(Base As String, Relativa As String) As String
         Dim Combinada As String = IO.Path.Combine(Base, Relativa)
@@ -45,7 +37,7 @@ Partial Public Class FrmExplorador
         Dim RutaFicheros As String = Path.GetDirectoryName(Ruta)
         Dim NumFactura As Long = 0
         SetUltimaRutaUsada(RutaFicheros)
-        ClsLog.Notificacion(_translator.Traduce(Translator.LabelKey.ABRIR_FILE_CONSERVACION), NombreFichero,
+        ClsLog.Notificacion(_translator.Traduce(ClsLg.V._ClsLogMsg_ProcesarFichero), NombreFichero,
                     DatosExpediente, _Identificador)
 
         Try
@@ -55,15 +47,15 @@ Partial Public Class FrmExplorador
             ClsLog.Notificacion("Copiar Fichero al directorio de trabajo", FacturaValida)
             If (Not FacturaValida) Then
                 ClsLog.Notificacion("Fichero no copiado al directorio de trabajo", FacturaValida)
-                Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_COPIAR_FICHERO_TRABAJO))
+                Throw New Exception(_translator.Traduce(ClsLg.V._Error_CopiarFichero))
             End If
             Centinela(Prm, "PF001")
             If (Not (RutaProceso.Length() > _DirectorioTemp.Length())) Then
-                Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_RUTA_TEMPORAL))
+                Throw New Exception(_translator.Traduce(ClsLg.V._Error_RutaProcesoRutaDirectorio))
             End If
             Centinela(Prm, "PF002")
             If (Not ClsDirectorios.AgregarDirectorioTrabajo(RutaProceso)) Then
-                Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_CREAR_DIRECTORIO_TRABAJO))
+                Throw New Exception(_translator.Traduce(ClsLg.V._Error_AgregarRutaDirectorio))
             End If
             Centinela(Prm, "PF003")
             ClsLog.Notificacion("Directorio Temporal", _DirectorioTemp)
@@ -75,7 +67,7 @@ Partial Public Class FrmExplorador
                 File.Delete(RutaFichero)
             Else
                 ClsLog.Notificacion("Error de Extración", RutaFichero, RutaProceso)
-                Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_EXTRAER_FICHERO))
+                Throw New Exception(_translator.Traduce(ClsLg.V._Error_DescomprimirDirectorio))
             End If
             Centinela(Prm, "PF004")
             If (Not ClsValidarFirma.ValidarFirma(DatosExpediente, Firma)) Then
@@ -84,7 +76,7 @@ Partial Public Class FrmExplorador
             ClsLog.Notificacion("Validación de Firma", True)
             Centinela(Prm, "PF005")
             If (Not ClsDescerializar.DeserializarFichero(Facturas, DatosExpediente)) Then
-                Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_DESERIALIZAR_FICHERO))
+                Throw New Exception(_translator.Traduce(ClsLg.V._Error_Descerializar))
             End If
             ClsLog.Notificacion("Descerializar Fichero", True)
             Centinela(Prm, "PF006")
@@ -178,9 +170,9 @@ Partial Public Class FrmExplorador
                 End Try
                 Try
                     If (Item.Tipo = 0) Then
-                        Factura.Tipo = _translator.Traduce(Translator.LabelKey.FACTURA_TIPO_EXPEDIENTE)
+                        Factura.Tipo = _translator.Traduce(ClsLg.V._Tipo_Factura_Emitida)
                     Else
-                        Factura.Tipo = _translator.Traduce(Translator.LabelKey.FACTURA_TIPO_FACTURA_APLAZADA_PAGO)
+                        Factura.Tipo = _translator.Traduce(ClsLg.V._Tipo_Factura_Recibida)
                     End If
                 Catch ex As Exception
                     Factura.Tipo = String.Empty
@@ -208,7 +200,7 @@ Partial Public Class FrmExplorador
                         Factura.Adjuntos,
                         Factura.NombreAdjuntos,
                         Factura.Entidad, Factura.Tipo, Factura.Concepto, Factura.NumeroFactura, RutaProceso, _Identificador) Then
-                    Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_INSERTAR_FACTURA))
+                    Throw New Exception(_translator.Traduce(ClsLg.V._Error_InsertarFactura))
                 End If
                 '------------------------------------------------------------------------
                 'GESTION DE LOS IMPUESTOS
@@ -251,12 +243,12 @@ Partial Public Class FrmExplorador
                         Impuesto.BaseImp, Impuesto.TipoImp,
                         Impuesto.Recargo, Impuesto.CtaIva,
                         Impuesto.CuotaReq, Impuesto.TipoRec, _Identificador) Then
-                            Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_INSERTAR_IMPUESTO))
+                            Throw New Exception(_translator.Traduce(ClsLg.V._Error_InsertarImpuestos))
                         End If
                     Next
 
                     If Not ActualizarBaseImponible(Factura.NumArchivo, Impuesto.baseImponible) Then
-                        Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_ACTUALIZAR_BASE_IMPONIBLE))
+                        Throw New Exception(_translator.Traduce(ClsLg.V._Error_ActualizarBaseImponible))
                     End If
                 End If
                 Centinela(Prm, "PF007")
@@ -301,7 +293,7 @@ Partial Public Class FrmExplorador
                 If (Moneda.NumArchivo > 0) Then
                     If Not InsertarMoneda(Moneda.NumArchivo,
                         Moneda.Moneda, Moneda.ImporteOriginal, Moneda.Cambio, Moneda.FechaCambio, _Identificador) Then
-                        Throw New Exception(_translator.Traduce(Translator.LabelKey.ERROR_INSERTAR_MONEDA))
+                        Throw New Exception(_translator.Traduce(ClsLg.V._Error_InsertarMonedas))
                     End If
                 End If
 
@@ -316,14 +308,14 @@ Partial Public Class FrmExplorador
                         For Each Fichero In arr
                             it += 1
                             Dim RutaAdjunto As String = RutaDentroDe(RutaProceso, Fichero)
-                            If RutaAdjunto IsNot Nothing AndAlso (Len(Trim(arrNames(0)))) > 0 Then
-                                SqlInsertarAdjunto(Item.NumArchivo, arrNames(0),
+                            If RutaAdjunto IsNot Nothing AndAlso (Len(Trim(arrNames(it - 1)))) > 0 Then
+                                SqlInsertarAdjunto(Item.NumArchivo, arrNames(it - 1),
                                         RutaAdjunto, _Identificador)
                             End If
                         Next Fichero
                     End If
                 Catch ex As Exception
-                    Throw New Exception(_translator.Traduce(Translator.LabelKey.ADJUNTO_NO_GESTIONADO))
+                    Throw New Exception(_translator.Traduce(ClsLg.V._Error_InsertarAdjuntos))
                 End Try
             Next
             Centinela(Prm, "PF008")

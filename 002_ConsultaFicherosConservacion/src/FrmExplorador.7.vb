@@ -298,7 +298,7 @@ Partial Public Class FrmExplorador
 
             'CUOTA IRPF.
             If Len(Trim(TxtFactura0.Text)) > 0 And IsNumeric(TxtFactura0.Text) And OperadorDe(cmbFactura0) <> "" Then
-                If OperadorDe(cmbFactura0) = "LIKE" Then
+                If OperadorDe(cmbFactura0) = "Like" Then
                     strSQL &= " AND CuotaIRPF " & OperadorDe(cmbFactura0) & "'%" & ClsConversiones.DecimalesToSQL(TxtFactura0.Text) & "%'"
                 Else
                     strSQL &= " AND CuotaIRPF " & OperadorDe(cmbFactura0) & ClsConversiones.DecimalesToSQL(TxtFactura0.Text)
@@ -414,10 +414,10 @@ Partial Public Class FrmExplorador
             If OperadorDe(cboIvas1) <> "" And IsNumeric(txtCuotaImp.Text) Then
                 If bFirst Then
                     strRet = " AND NumArchivo IN (SELECT Impuestos.NumArchivo FROM Impuestos, Facturas WHERE Facturas.NumArchivo= Impuestos.NumArchivo "
-                    strRet &= " AND TotRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
+                    strRet &= " AND CuotaRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
                     bFirst = False
                 Else
-                    strRet &= " AND TotRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
+                    strRet &= " AND CuotaRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
                 End If
             End If
 
@@ -425,10 +425,10 @@ Partial Public Class FrmExplorador
             If OperadorDe(cboIvas2) <> "" And IsNumeric(txtIva2.Text) Then
                 If bFirst Then
                     strRet = " AND NumArchivo IN (SELECT Impuestos.NumArchivo FROM Impuestos, Facturas WHERE Facturas.NumArchivo= Impuestos.NumArchivo "
-                    strRet &= " AND TotIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
+                    strRet &= " AND CuotaIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
                     bFirst = False
                 Else
-                    strRet &= " AND TotIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
+                    strRet &= " AND CuotaIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
                 End If
             End If
 
@@ -482,11 +482,11 @@ Partial Public Class FrmExplorador
 
             'CUOTA RECARGO
             If OperadorDe(cboIvas1) <> "" And IsNumeric(txtCuotaImp.Text) Then _
-                strRet = strRet & " AND TotRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
+                strRet = strRet & " AND CuotaRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
 
             'IVA
             If OperadorDe(cboIvas2) <> "" And IsNumeric(txtIva2.Text) Then _
-                strRet = strRet & " AND TotIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
+                strRet = strRet & " AND CuotaIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
 
             strRet = strRet & ")"
 

@@ -19,11 +19,17 @@ Partial Public Class FrmExplorador
             '' Estados
             EstadoInterfaz(EstadosInterfaz.BusquedaOn)
 
+            If LvFacturas.CheckedItems.Count = 0 Then
+                EstadoInterfaz(EstadosInterfaz.BusquedaOff)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeExportar), MsgBoxStyle.Information)
+                Exit Function
+            End If
+
             Excel = New ClsExcel
 
             'Obtenemos Nombre del Archivo
             Dialogo = New SaveFileDialog
-            Dialogo.Filter = _translator.Traduce(Translator.LabelKey.MsjFiltroVistaPrevia)
+            Dialogo.Filter = _translator.Traduce(ClsLg.V._Config_FiltroVentanaDialogoXlsx)
             Dialogo.ShowDialog()
 
             ' A cancelled dialog leaves FileName empty. The interface state is restored and the
@@ -44,7 +50,7 @@ Partial Public Class FrmExplorador
             dtrFacturas = AccesoDatos.EjecutaConsultaReader(Concepto)
 
             ''Cabecera
-            Excel.SetMerge("B1", "Q1", _translator.Traduce(Translator.LabelKey.Resumen), ClsExcel.Alineacion.Centro)
+            Excel.SetMerge("B1", "Q1", _translator.Traduce(ClsLg.V._CampoInforme_Titulo), ClsExcel.Alineacion.Centro)
             Excel.SetMerge("B2", "Q2", Now.ToString, ClsExcel.Alineacion.Derecha)
             ' Column 1 is kept at width 1 as a narrow left margin before the table, which starts
             ' in column B.
@@ -57,29 +63,29 @@ Partial Public Class FrmExplorador
             For intFilaTabla = 2 To 18
                 Excel.SetWidthPorDefecto(intFilaTabla, 12)
 
-                If intFilaTabla = 2 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblArchivo), True)
-                If intFilaTabla = 3 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblNumeroFactura), True)
+                If intFilaTabla = 2 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_NArchivo), True)
+                If intFilaTabla = 3 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_NFactura), True)
                 If intFilaTabla = 4 Then
-                    Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblEmisor), True)
+                    Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_Entidad), True)
                     Excel.SetWidthPorDefecto(intFilaTabla, 40)
                 End If
-                If intFilaTabla = 5 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblCif), True)
-                If intFilaTabla = 6 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblTipo), True)
-                If intFilaTabla = 7 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblFechaFac), True)
+                If intFilaTabla = 5 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CifNif), True)
+                If intFilaTabla = 6 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipodeFact), True)
+                If intFilaTabla = 7 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_FEmision), True)
                 If intFilaTabla = 8 Then
-                    Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblConcepto), True)
+                    Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_Concepto), True)
                     Excel.SetWidthPorDefecto(intFilaTabla, 40)
                 End If
 
-                If intFilaTabla = 9 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblBase), True)
-                If intFilaTabla = 10 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblTPCiva), True)
-                If intFilaTabla = 11 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblCIVA), True)
-                If intFilaTabla = 12 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblTPCrecargo), True)
-                If intFilaTabla = 13 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblCR), True)
-                If intFilaTabla = 14 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblCI), True)
-                If intFilaTabla = 15 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblTPCIR), True)
-                If intFilaTabla = 16 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblCIRF), True)
-                If intFilaTabla = 17 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(Translator.LabelKey.LblCIR), True)
+                If intFilaTabla = 9 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_BaseImponible), True)
+                If intFilaTabla = 10 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipoIVA), True)
+                If intFilaTabla = 11 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CuotaIVA), True)
+                If intFilaTabla = 12 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipoREq), True)
+                If intFilaTabla = 13 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CuotaREQ), True)
+                If intFilaTabla = 14 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_ClaseIRPF), True)
+                If intFilaTabla = 15 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipoIRPF), True)
+                If intFilaTabla = 16 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CuotaIRPF), True)
+                If intFilaTabla = 17 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_Total), True)
             Next
 
             '' Cosumimos la consulta
@@ -247,15 +253,15 @@ Partial Public Class FrmExplorador
                 objMail = New ClsMailOutlook
                 ' The recipient comes from a translation key, so it can differ per language.
                 lstMailSend = New List(Of String) From {
-                    _translator.Traduce(Translator.LabelKey.MsgDestinatarioMail)
+                    _translator.Traduce(ClsLg.V._Msg_EnvioMail_Destinatario)
                 }
                 ' The subject gets the current time appended so that repeated sends can be told
                 ' apart.
-                objMail.EnviarEmail(lstAdjuntos, lstMailSend, _translator.Traduce(Translator.LabelKey.MsgSujetoMail) & Space(1) & CStr(Now), _translator.Traduce(Translator.LabelKey.MsgCuerpoMail), True)
+                objMail.EnviarEmail(lstAdjuntos, lstMailSend, _translator.Traduce(ClsLg.V._Msg_EnvioMail_Asunto) & Space(1) & CStr(Now), _translator.Traduce(ClsLg.V._Msg_EnvioMail_Mensaje), True)
             Else
                 ' Reached when nothing was checked or every checked file is missing. The function
                 ' still returns True.
-                MsgBox(_translator.Traduce(Translator.LabelKey.MsgErrorFicheroEmail), vbInformation)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_EnvioMail_RequiereFicherosAjuntos), vbInformation)
             End If
 
             objMail = Nothing
@@ -270,6 +276,48 @@ Partial Public Class FrmExplorador
 
         End Try
     End Function
+
+    ''' <summary>
+    ''' Sends each checked invoice's document to print through the viewer and lists the result of
+    ''' each in the result window. The viewer prints only the PDF documents it can display.
+    ''' </summary>
+    Private Sub Imprimir()
+        Try
+            EstadoInterfaz(EstadosInterfaz.BusquedaOn)
+            If LvFacturas.CheckedItems.Count = 0 Then
+                EstadoInterfaz(EstadosInterfaz.BusquedaOff)
+                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeImprimir), MsgBoxStyle.Information)
+                Exit Sub
+            End If
+
+            Dim Resultado As New System.Text.StringBuilder
+            For Each Item As ListViewItem In LvFacturas.CheckedItems
+                Dim Documento As String = Item.SubItems(10).Text
+                Mensaje(_translator.Traduce(ClsLg.V._Msg_Imp_Imprimiendo), IO.Path.GetFileName(Documento))
+                Resultado.AppendLine(Space(3) & "* " & _translator.Traduce(ClsLg.V._Msg_Imp_Documento) & ": " & IO.Path.GetFileName(Documento))
+                GdViewer.SetLicenseNumber(_Config_LicenciaGdViewer)
+                If IO.Path.GetExtension(Documento).ToLower = _Config_ExtensionPDF AndAlso
+                   GdViewer.DisplayFromFile(Documento) = GdPictureStatus.OK AndAlso GdViewer.Print() = GdPictureStatus.OK Then
+                    Resultado.AppendLine(Space(5) & _translator.Traduce(ClsLg.V._Msg_Imp_Enviado))
+                Else
+                    Resultado.AppendLine(Space(5) & _translator.Traduce(ClsLg.V._Msg_Imp_NoSePuedeImprimir))
+                End If
+            Next
+            Resultado.AppendLine().AppendLine(Space(3) & _translator.Traduce(ClsLg.V._Msg_Imp_FinalizadoProceso))
+
+            Dim FrmMensaje As New VentanaMensajes With {
+                .Titulo = _translator.Traduce(ClsLg.V._Msg_Imp_ResultadoImpresion),
+                .Mensaje = vbCrLf & Resultado.ToString,
+                .BotonEtiqueta = _translator.Traduce(ClsLg.V._Msg_Ventana_BotonCerrar)
+            }
+            FrmMensaje.ShowDialog()
+
+            EstadoInterfaz(EstadosInterfaz.BusquedaOff)
+        Catch ex As Exception
+            EstadoInterfaz(EstadosInterfaz.BusquedaOff)
+            ClsLog.Notificacion(ex.TargetSite.Name, ex.Source, ex.Message)
+        End Try
+    End Sub
 
     ''' <summary>
     ''' The subitem order (name, process path, identifier) must match the column order of

@@ -22,7 +22,7 @@ Partial Public Class FrmExplorador
     Private ClsProceso As ClsProceso
     Private ClsDirectorios As ClsDirectorios
     Private ClsLog As ClsNotificaciones
-    Private _translator As Translator
+    Private _translator As ClsLg
 
     Private LogFicherosOk As ClsNotificaciones
     Private LogFicherosErrores As ClsNotificaciones
@@ -35,8 +35,8 @@ Partial Public Class FrmExplorador
     Private Const _Msg_FicherosConservacion = "No existen ficheros de Conservación para visualizar"
     Private Const _Msg_MantenimientoDirTemporal As String = "Es necesario realizar mantenimiento del Directorio de Trabajo, Se borrarán directorios y ficheros de la Ruta Temporal:"
     Private Const _Config_BaseImp As String = "Base"
-    Private Const _Config_CuotaImp As String = "TotRec"
-    Private Const _Config_TxtIva2 As String = "TotIva"
+    Private Const _Config_CuotaImp As String = "CuotaRec"
+    Private Const _Config_TxtIva2 As String = "CuotaIva"
     Private Const _Config_LibroNombre As String = ("LibroRegistro.xml")
     Private Const _Config_FicheroNoEncontrado As String = "404.html"
     Private Const _Config_UrlObtaLixConservacion As String = "https://www.obtalix.com/conservacion/"
@@ -50,7 +50,7 @@ Partial Public Class FrmExplorador
     Private Const _Config_ExtensionPDF As String = ".pdf"
     Private Const _Config_ExtensionLOG As String = ".log"
     Private Const _Config_ExtensionHTML As String = ".html"
-    Private Const _Config_AppNombre = "BelleNia" ' Nombre con el que trabaja la aplicación en el registro de SO
+    Private Const _Config_AppNombre = "EdasConsulta" ' Nombre con el que trabaja la aplicación en el registro de SO
     Private Const _Config_AppTitulo As String = "Consulta Ficheros Conservacion"
     ''' <summary>
     ''' A file dialog filter takes the form "description|pattern". The text before the bar is shown
@@ -76,14 +76,10 @@ Partial Public Class FrmExplorador
     ''' </summary>
     Private Const _objeto_LvAdjuntos As String = "LvAdjuntos"
     ''' <summary>
-    ''' This is the full key path including the HKEY_CURRENT_USER root, so each Windows user keeps a
-    ''' separate last-used value.
-    ''' </summary>
-    Private Const _ClaveUltimaUsada = "HKEY_CURRENT_USER\Software\BelleNia\Configuraciones"
-    ''' <summary>
     ''' This is the name of the SQL Server LocalDB instance that the connection targets.
     ''' </summary>
     Private Const _NombreSqlLocalDB As String = ("MSSQLLocalDB")
+    Private Const _Config_InstaladorSqlLocalDB As String = "SqlLocalDB.msi"
     ''' <summary>
     ''' This is the only filter-list query with an ORDER BY. The other DISTINCT lists below come
     ''' back in no guaranteed order.

@@ -60,6 +60,63 @@ Partial Public Class FrmExplorador
         Mensaje(String.Empty, String.Empty, String.Empty)
     End Sub
 #End Region
+#Region "Acciones del listado y del visor"
+    ''' <summary>
+    ''' The list buttons, dispatched by the control's Name as in AccionesInterfaz.
+    ''' </summary>
+    Private Sub AccionesListado(sender As Object, e As EventArgs) _
+        Handles BtnSel.Click, BtnNotSel.Click, BtnGrabar.Click, BtnEnviar.Click, BtnExportar.Click, BtnFirma.Click, BtnImprimir.Click, BtnAbrirPdf.Click, BtnAbrirXml.Click
+        Select Case DirectCast(sender, Button).Name
+            Case "BtnSel" : SeleccionarTodos()
+            Case "BtnNotSel" : DeseleccionarTodos()
+            Case "BtnGrabar" : GrabarFacturarAdjuntos()
+            Case "BtnEnviar" : EnviarAdjuntos()
+            Case "BtnExportar" : Exportar()
+            Case "BtnFirma" : ValidarFirmasXml()
+            Case "BtnImprimir" : Imprimir()
+            Case "BtnAbrirPdf", "BtnAbrirXml" : Abrir(UltimoFicheroSeleccionado)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The viewer toolbar: each button runs the GdViewerAccion of the same name.
+    ''' </summary>
+    Private Sub AccionesVisor(sender As Object, e As EventArgs) _
+        Handles BtnPrimera.Click, BtnAnterior.Click, BtnSiguiente.Click, BtnUlt.Click, BtnMax.Click, BtnMenos.Click, BtnTotal.Click,
+                BtnAlto.Click, BtnAncho.Click, BtnGirar.Click, BtnRotarDer.Click, BtnRotarIzq.Click, BtnMano.Click, BtnArea.Click, BtnPuntero.Click
+        Select Case DirectCast(sender, Button).Name
+            Case "BtnPrimera" : GdViewerAccion(FuncionesGdViewer.Primera)
+            Case "BtnAnterior" : GdViewerAccion(FuncionesGdViewer.Anterior)
+            Case "BtnSiguiente" : GdViewerAccion(FuncionesGdViewer.Siguiente)
+            Case "BtnUlt" : GdViewerAccion(FuncionesGdViewer.Ultima)
+            Case "BtnMax" : GdViewerAccion(FuncionesGdViewer.Max)
+            Case "BtnMenos" : GdViewerAccion(FuncionesGdViewer.Menos)
+            Case "BtnTotal" : GdViewerAccion(FuncionesGdViewer.Total)
+            Case "BtnAlto" : GdViewerAccion(FuncionesGdViewer.Alto)
+            Case "BtnAncho" : GdViewerAccion(FuncionesGdViewer.Ancho)
+            Case "BtnGirar" : GdViewerAccion(FuncionesGdViewer.Girar)
+            Case "BtnRotarDer" : GdViewerAccion(FuncionesGdViewer.RotarDerecha)
+            Case "BtnRotarIzq" : GdViewerAccion(FuncionesGdViewer.RotarIzquierda)
+            Case "BtnMano" : GdViewerAccion(FuncionesGdViewer.Mano)
+            Case "BtnArea" : GdViewerAccion(FuncionesGdViewer.Area)
+            Case "BtnPuntero" : GdViewerAccion(FuncionesGdViewer.Puntero)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Shows or hides the preview panel.
+    ''' </summary>
+    Private Sub BtnExtender_Click(sender As Object, e As EventArgs) Handles BtnExtender.Click
+        SplitContainer1.Panel2Collapsed = Not SplitContainer1.Panel2Collapsed
+        BtnExtender.Text = _translator.Traduce(If(SplitContainer1.Panel2Collapsed, ClsLg.V._texto_Extender, ClsLg.V._texto_Contraer))
+    End Sub
+
+    Private Sub Idioma_Click(sender As Object, e As EventArgs) Handles LgES.Click, LgEN.Click
+        _translator.SetIdioma = If(sender Is LgEN, ClsLg.Idioma.Ingles, ClsLg.Idioma.Español)
+        CargarEtiquetas()
+    End Sub
+#End Region
+
 #Region "Funciones del Visor GdViewer"
     Private Sub GdViewer_Load_1(sender As Object, e As EventArgs) Handles GdViewer.Load
 
