@@ -85,6 +85,7 @@ Partial Public Class FrmExplorador
             For Each Item As FacturasFactura In Facturas.Factura
                 Factura.Reset()
                 Impuesto.Reset()
+                Moneda = New ClsMoneda
                 NumFactura = NumFactura + 1
                 PorcCarga = CStr(CInt((Factura.Contador * 100) / Facturas.Factura.Count)) & "%"
                 Factura.Contador = Factura.Contador + 1

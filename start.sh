@@ -1,0 +1,18 @@
+#!/bin/bash
+# Starts the program here: the SqlLocalDB stand-in (if it is not running yet), then the program from
+# its output folder, with the stand-in tool on PATH and the connection setting pointed at it.
+set -e
+cd "$(dirname "$0")"
+TOOL="$PWD/stubs/SqlLocalDB/bin/Debug"
+APP="$PWD/002_ConsultaFicherosConservacion/src/bin/Debug"
+PORT=$(sed -n 's/.*key="Puerto" value="\([0-9]*\)".*/\1/p' "$TOOL/SqlLocalDB.exe.config")
+chmod +x "$TOOL/SqlLocalDB.exe"
+export PATH="$TOOL:$PATH" MONO_IOMAP=all
+if ! mono "$TOOL/SqlLocalDB.exe" info MSSQLLocalDB | grep "En ejecución" >/dev/null; then
+  mono "$TOOL/SqlLocalDB.exe" start MSSQLLocalDB > "${TMPDIR:-/tmp}/SqlLocalDB.log" 2>&1 &
+  sleep 2
+fi
+sed -i "s|connectionString=\"[^\"]*\"|connectionString=\"Data Source=127.0.0.1,$PORT;Initial Catalog=master;User ID=sa;Password=\"|" \
+  "$APP/ConsultaFicherosConservacion.exe.config"
+cd "$APP"
+exec mono ConsultaFicherosConservacion.exe "$@"
