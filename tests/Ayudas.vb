@@ -75,11 +75,16 @@ Friend Module Ayudas
     Private Sub Atender(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse Not (f.Modal OrElse TypeOf f Is VentanaMensajes) Then Continue For
-            If Respuestas.Count > 0 AndAlso Respuestas.Peek()(f) Then
-                Respuestas.Dequeue()
-            Else
-                Cerrar(f)
-            End If
+            Try
+                If Respuestas.Count > 0 AndAlso Respuestas.Peek()(f) Then
+                    Respuestas.Dequeue()
+                Else
+                    Cerrar(f)
+                End If
+            Catch ex As Exception
+                Vistos.Add(ex.ToString())
+                Botones(f).Last().PerformClick()
+            End Try
             Return
         Next
     End Sub
@@ -95,7 +100,7 @@ Friend Module Ayudas
         ElseIf f.GetType().Name = "MessageBoxForm" Then
             Botones(f).Last().PerformClick()
         Else
-            Botones(f).First(Function(b) b.Text = "Cancel").PerformClick()
+            Botones(f).First(Function(b) b.Text = "Cancel" OrElse b Is Botones(f).Last()).PerformClick()
         End If
     End Sub
 
@@ -121,7 +126,7 @@ Friend Module Ayudas
         Return Function(f)
                    Dim arbol As Control = f.Controls.OfType(Of TreeView)().FirstOrDefault()
                    If arbol Is Nothing Then Return False
-                   arbol.GetType().GetProperty("SelectedPath", Todos).SetValue(arbol, carpeta)
+                   DirectCast(Miembro(arbol, "parentDialog"), FolderBrowserDialog).SelectedPath = carpeta
                    Botones(f).First(Function(b) b.Text = "OK").PerformClick()
                    Return True
                End Function

@@ -7,7 +7,7 @@ dotnet build ConsultaFicherosConservacion.slnx -nologo -v q || exit 1
 TOOL="$PWD/stubs/SqlLocalDB/bin/Debug"
 OUT="$PWD/tests/bin/Debug"
 chmod +x "$TOOL/SqlLocalDB.exe"
-export PATH="$TOOL:$PWD/tests/sistema:$PATH" MONO_IOMAP=all
+export PATH="$TOOL:$PATH" MONO_IOMAP=all
 STARTED=
 if ! mono "$TOOL/SqlLocalDB.exe" info MSSQLLocalDB | grep "En ejecución" >/dev/null; then
   mono "$TOOL/SqlLocalDB.exe" start MSSQLLocalDB > "$OUT/SqlLocalDB.log" 2>&1 &

@@ -158,9 +158,11 @@ Namespace GdPicture9
         End Sub
 
         Public Sub ZoomIN()
+            Zoom *= 1 + ZoomStep / 100
         End Sub
 
         Public Sub ZoomOUT()
+            Zoom /= 1 + ZoomStep / 100
         End Sub
 
         Public Sub ZoomRect()
