@@ -122,4 +122,20 @@ Public Class PruebasCarga
         Assert.False(Directory.Exists(carpeta))
     End Sub
 
+    <Fact>
+    Sub PrimerInicioSinLocalDB_PreguntaYAlResponderNoTermina()
+        Dim inicio As New ProcessStartInfo("mono", "ConsultaFicherosConservacion.exe") With {
+            .UseShellExecute = False, .RedirectStandardError = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
+        inicio.EnvironmentVariables("PATH") = "/usr/bin:/bin"
+        Using programa As Process = Process.Start(inicio)
+            Dim buscar As Process = Process.Start(New ProcessStartInfo("timeout", "60 xdotool search --sync --onlyvisible --name ^No$") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim boton As String = buscar.StandardOutput.ReadLine()
+            Assert.False(String.IsNullOrEmpty(boton), "the install question was not shown")
+            Process.Start("xdotool", "mousemove --window " & boton & " 20 10 click 1").WaitForExit()
+            Assert.True(programa.WaitForExit(30000))
+            If Not programa.HasExited Then programa.Kill()
+        End Using
+    End Sub
+
 End Class
