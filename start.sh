@@ -3,6 +3,7 @@
 # its output folder, with the stand-in tool on PATH and the connection setting pointed at it.
 set -e
 cd "$(dirname "$0")"
+dotnet build ConsultaFicherosConservacion.slnx -nologo -v q > /dev/null || exit 1
 TOOL="$PWD/stubs/SqlLocalDB/bin/Debug"
 APP="$PWD/002_ConsultaFicherosConservacion/src/bin/Debug"
 PORT=$(sed -n 's/.*key="Puerto" value="\([0-9]*\)".*/\1/p' "$TOOL/SqlLocalDB.exe.config")
