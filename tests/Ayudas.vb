@@ -161,10 +161,12 @@ Friend Module Ayudas
         Return lista.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(columna).Text).ToArray()
     End Function
 
-    Sub MarcarTodas(lista As ListView)
-        For Each item As ListViewItem In lista.Items
-            item.Checked = True
-        Next
+    ''' <summary>Selects the row whose key or name is the given text, as a click does.</summary>
+    Sub Elegir(lista As ListView, texto As String)
+        Dim item As ListViewItem = lista.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = texto OrElse i.SubItems(1).Text = texto)
+        item.Focused = True
+        item.Selected = True
+        Application.DoEvents()
     End Sub
 
 End Module

@@ -17,13 +17,6 @@ Public Class PruebasAcciones
         Return f
     End Function
 
-    Private Shared Sub Elegir(lista As ListView, texto As String)
-        Dim item As ListViewItem = lista.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = texto)
-        item.Focused = True
-        item.Selected = True
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Sub Exportar_EscribeUnaFilaPorImpuestoYLasSumas()
         Dim destino As String = Path.Combine(Path.GetTempPath(), "Facturas" & Guid.NewGuid().ToString("N") & ".xlsx")

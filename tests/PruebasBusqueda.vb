@@ -133,20 +133,14 @@ Public Class PruebasBusqueda
                       End Sub)
             Dim facturas As ListView = Ctl(Of ListView)(f, "LvFacturas")
             Dim adjuntos As ListView = Ctl(Of ListView)(f, "LvAdjuntos")
-            Dim elegir = Sub(lista As ListView, texto As String)
-                             Dim item As ListViewItem = lista.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(1).Text = texto OrElse i.Text = texto)
-                             item.Focused = True
-                             item.Selected = True
-                             Application.DoEvents()
-                         End Sub
-            elegir(facturas, "1001")
+            Elegir(facturas, "1001")
             Assert.Equal({"Albaran", "Pedido"}, Textos(adjuntos, 1).OrderBy(Function(n) n).ToArray())
             Assert.Equal(facturas.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "1001").SubItems(10).Text, Miembro(f, "UltimoFicheroSeleccionado"))
-            elegir(adjuntos, "Pedido")
+            Elegir(adjuntos, "Pedido")
             Dim pedido As String = adjuntos.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(1).Text = "Pedido").SubItems(2).Text
             Dim html As String = Path.Combine(Path.GetDirectoryName(pedido), "visor_pedido1001.xml.html")
             Assert.Contains("Papel A4", File.ReadAllText(html))
-            elegir(facturas, "1002")
+            Elegir(facturas, "1002")
             Assert.Empty(adjuntos.Items)
             Assert.True(Ctl(Of Button)(f, "BtnAbrirXml").Visible)
             Assert.Contains("1002", File.ReadAllText(Directory.GetFiles(Path.GetDirectoryName(pedido), "visor_factura1002.xml.html").Single()))

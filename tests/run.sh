@@ -14,7 +14,8 @@ if ! mono "$TOOL/SqlLocalDB.exe" info MSSQLLocalDB | grep "En ejecución" >/dev/
   STARTED=$!
   sleep 2
 fi
-RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+PACKAGES=$(dotnet nuget locals global-packages -l | sed "s/^global-packages: *//")
+RUNNER="$PACKAGES/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$RUNNER" "$OUT/ConsultaFicherosConservacion.Tests.dll" -noshadow -parallel none "$@" | tee "$OUT/xunit.log"
 RC=${PIPESTATUS[0]}
 [ -n "$STARTED" ] && kill "$STARTED"

@@ -42,23 +42,20 @@ Namespace Global.AccesoDatos
         ''' Runs a statement and returns the rows it affected. An error is kept and reaches the caller.
         ''' </summary>
         Public Function EjecutaConsulta(ByVal Sql As String) As Integer
-            Try
-                Using cmd As New SqlCommand(Sql, Conectar())
-                    Return cmd.ExecuteNonQuery()
-                End Using
-            Catch ex As Exception
-                UltimoError = ex.Message
-                Throw
-            End Try
+            Return Ejecutar(Sql, Function(cmd) cmd.ExecuteNonQuery())
         End Function
 
         ''' <summary>
         ''' Runs a query and returns its open reader; the caller closes it.
         ''' </summary>
         Public Function EjecutaConsultaReader(ByVal Sql As String) As SqlDataReader
+            Return Ejecutar(Sql, Function(cmd) cmd.ExecuteReader())
+        End Function
+
+        Private Function Ejecutar(Of T)(ByVal Sql As String, ByVal Accion As Func(Of SqlCommand, T)) As T
             Try
                 Using cmd As New SqlCommand(Sql, Conectar())
-                    Return cmd.ExecuteReader()
+                    Return Accion(cmd)
                 End Using
             Catch ex As Exception
                 UltimoError = ex.Message

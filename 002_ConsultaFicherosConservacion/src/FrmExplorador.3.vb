@@ -463,11 +463,7 @@ Partial Public Class FrmExplorador
             Dim strInicio As String = String.Empty
             Dim CadenaSalida As String = String.Empty
 
-            If LvFacturas.CheckedItems.Count = 0 Then
-                EstadoInterfaz(EstadosInterfaz.BusquedaOff)
-                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeValidarFirma), MsgBoxStyle.Information)
-                Exit Sub
-            End If
+            If SinMarcar(ClsLg.V._Msg_MensajeValidarFirma) Then Exit Sub
 
             'Llamada a la funcion global de validar firmas digitales.
             ClsValidarFirma.ValidarFirmas(LvFacturas, 10, CadenaSalida)

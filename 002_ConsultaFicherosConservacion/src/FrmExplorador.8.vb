@@ -19,11 +19,7 @@ Partial Public Class FrmExplorador
             '' Estados
             EstadoInterfaz(EstadosInterfaz.BusquedaOn)
 
-            If LvFacturas.CheckedItems.Count = 0 Then
-                EstadoInterfaz(EstadosInterfaz.BusquedaOff)
-                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeExportar), MsgBoxStyle.Information)
-                Exit Function
-            End If
+            If SinMarcar(ClsLg.V._Msg_MensajeExportar) Then Exit Function
 
             Excel = New ClsExcel
 
@@ -278,17 +274,23 @@ Partial Public Class FrmExplorador
     End Function
 
     ''' <summary>
+    ''' With no invoice checked, ends the search state and tells the user to check some.
+    ''' </summary>
+    Private Function SinMarcar(ByVal Mensaje As ClsLg.V) As Boolean
+        If LvFacturas.CheckedItems.Count > 0 Then Return False
+        EstadoInterfaz(EstadosInterfaz.BusquedaOff)
+        MsgBox(_translator.Traduce(Mensaje), MsgBoxStyle.Information)
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Sends each checked invoice's document to print through the viewer and lists the result of
     ''' each in the result window. The viewer prints only the PDF documents it can display.
     ''' </summary>
     Private Sub Imprimir()
         Try
             EstadoInterfaz(EstadosInterfaz.BusquedaOn)
-            If LvFacturas.CheckedItems.Count = 0 Then
-                EstadoInterfaz(EstadosInterfaz.BusquedaOff)
-                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeImprimir), MsgBoxStyle.Information)
-                Exit Sub
-            End If
+            If SinMarcar(ClsLg.V._Msg_MensajeImprimir) Then Exit Sub
 
             Dim Resultado As New System.Text.StringBuilder
             For Each Item As ListViewItem In LvFacturas.CheckedItems

@@ -9,28 +9,23 @@ Namespace GdPicture9
 
     Public Enum GdPictureStatus
         OK = 0
-        GenericError = 1
-        FileNotFound = 2
-        NotLicensed = 3
+        FileNotFound = 1
+        NotLicensed = 2
     End Enum
 
     Public Enum DisplayQuality
-        DisplayQualityLow = 0
         DisplayQualityBicubicHQ = 4
     End Enum
 
     Public Enum ViewerDocumentAlignment
-        DocumentAlignmentTopLeft = 0
         DocumentAlignmentMiddleCenter = 2
     End Enum
 
     Public Enum ViewerDocumentPosition
-        DocumentPositionTopLeft = 0
         DocumentPositionMiddleCenter = 2
     End Enum
 
     Public Enum MouseButton
-        MouseButtonNone = 0
         MouseButtonLeft = 1
     End Enum
 
@@ -41,12 +36,10 @@ Namespace GdPicture9
     End Enum
 
     Public Enum ViewerMouseWheelMode
-        MouseWheelModeZoom = 0
         MouseWheelModeVerticalScroll = 1
     End Enum
 
     Public Enum ViewerZoomMode
-        ZoomMode100 = 0
         ZoomModeFitToViewer = 1
     End Enum
 
