@@ -410,25 +410,25 @@ Partial Public Class FrmExplorador
                 End If
             End If
 
-            'CUOTA RECARGO
+            'CUOTA IMPUESTO
             If OperadorDe(cboIvas1) <> "" And IsNumeric(txtCuotaImp.Text) Then
                 If bFirst Then
                     strRet = " AND NumArchivo IN (SELECT Impuestos.NumArchivo FROM Impuestos, Facturas WHERE Facturas.NumArchivo= Impuestos.NumArchivo "
-                    strRet &= " AND CuotaRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
+                    strRet &= " AND CuotaIva" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
                     bFirst = False
                 Else
-                    strRet &= " AND CuotaRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
+                    strRet &= " AND CuotaIva" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
                 End If
             End If
 
-            'IVA
+            'CUOTA RECARGO
             If OperadorDe(cboIvas2) <> "" And IsNumeric(txtIva2.Text) Then
                 If bFirst Then
                     strRet = " AND NumArchivo IN (SELECT Impuestos.NumArchivo FROM Impuestos, Facturas WHERE Facturas.NumArchivo= Impuestos.NumArchivo "
-                    strRet &= " AND CuotaIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
+                    strRet &= " AND CuotaRec" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
                     bFirst = False
                 Else
-                    strRet &= " AND CuotaIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
+                    strRet &= " AND CuotaRec" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
                 End If
             End If
 
@@ -480,13 +480,13 @@ Partial Public Class FrmExplorador
             If OperadorDe(cboIvas0) <> "" And IsNumeric(txtBaseImp.Text) Then _
                 strRet = strRet & " AND Base" & OperadorDe(cboIvas0) & DecimalesToSQL(txtBaseImp.Text)
 
-            'CUOTA RECARGO
+            'CUOTA IMPUESTO
             If OperadorDe(cboIvas1) <> "" And IsNumeric(txtCuotaImp.Text) Then _
-                strRet = strRet & " AND CuotaRec" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
+                strRet = strRet & " AND CuotaIva" & OperadorDe(cboIvas1) & DecimalesToSQL(txtCuotaImp.Text)
 
-            'IVA
+            'CUOTA RECARGO
             If OperadorDe(cboIvas2) <> "" And IsNumeric(txtIva2.Text) Then _
-                strRet = strRet & " AND CuotaIva" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
+                strRet = strRet & " AND CuotaRec" & OperadorDe(cboIvas2) & DecimalesToSQL(txtIva2.Text)
 
             strRet = strRet & ")"
 
