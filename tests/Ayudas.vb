@@ -59,6 +59,17 @@ Friend Module Ayudas
         Return f
     End Function
 
+    ''' <summary>Loads the sample file, lists every invoice and checks the given ones.</summary>
+    Function ConFacturas(ParamArray marcadas() As String) As FrmExplorador
+        Dim f As FrmExplorador = AbrirConFicheros("Conservacion.zip")
+        Pulsar(f, "btnBuscarFacturas")
+        For Each item As ListViewItem In Ctl(Of ListView)(f, "LvFacturas").Items
+            item.Checked = marcadas.Contains(item.Text)
+            Application.DoEvents()
+        Next
+        Return f
+    End Function
+
     ''' <summary>Queues the answers, in order, for the dialogs the next action opens. A dialog with
     ''' no answer left is closed (Cancel, No or OK) and its text kept in Vistos.</summary>
     Sub Responder(ParamArray respuestas() As Func(Of Form, Boolean))

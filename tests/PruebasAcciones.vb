@@ -6,17 +6,6 @@ Imports ClosedXML.Excel
 ''' </summary>
 Public Class PruebasAcciones
 
-    ''' <summary>Loads the sample file, lists every invoice and checks the given ones.</summary>
-    Private Shared Function ConFacturas(ParamArray marcadas() As String) As FrmExplorador
-        Dim f As FrmExplorador = AbrirConFicheros("Conservacion.zip")
-        Pulsar(f, "btnBuscarFacturas")
-        For Each item As ListViewItem In Ctl(Of ListView)(f, "LvFacturas").Items
-            item.Checked = marcadas.Contains(item.Text)
-            Application.DoEvents()
-        Next
-        Return f
-    End Function
-
     <Fact>
     Sub Exportar_EscribeUnaFilaPorImpuestoYLasSumas()
         Dim destino As String = Path.Combine(Path.GetTempPath(), "Facturas" & Guid.NewGuid().ToString("N") & ".xlsx")

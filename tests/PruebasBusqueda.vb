@@ -127,10 +127,8 @@ Public Class PruebasBusqueda
 
     <Fact>
     Sub Seleccionar_ListaAdjuntosYMuestraElXml()
-        Dim f As FrmExplorador = AbrirConFicheros("Conservacion.zip")
+        Dim f As FrmExplorador = ConFacturas()
         Try
-            Buscar(f, Sub(x)
-                      End Sub)
             Dim facturas As ListView = Ctl(Of ListView)(f, "LvFacturas")
             Dim adjuntos As ListView = Ctl(Of ListView)(f, "LvAdjuntos")
             Elegir(facturas, "1001")
@@ -151,10 +149,8 @@ Public Class PruebasBusqueda
 
     <Fact>
     Sub MarcarTodo_MarcaYDesmarcaCadaLista()
-        Dim f As FrmExplorador = AbrirConFicheros("Conservacion.zip")
+        Dim f As FrmExplorador = ConFacturas()
         Try
-            Buscar(f, Sub(x)
-                      End Sub)
             Dim facturas As ListView = Ctl(Of ListView)(f, "LvFacturas")
             Pulsar(f, "BtnSel")
             Assert.Equal(3, facturas.CheckedItems.Count)
@@ -174,10 +170,8 @@ Public Class PruebasBusqueda
 
     <Fact>
     Sub Ordenar_PorFechaNumeroYTexto()
-        Dim f As FrmExplorador = AbrirConFicheros("Conservacion.zip")
+        Dim f As FrmExplorador = ConFacturas()
         Try
-            Buscar(f, Sub(x)
-                      End Sub)
             Dim facturas As ListView = Ctl(Of ListView)(f, "LvFacturas")
             Dim ordenar = Function(columna As Integer) As String()
                               Llamar(facturas, "OnColumnClick", New ColumnClickEventArgs(columna))
