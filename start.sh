@@ -9,10 +9,7 @@ APP="$PWD/002_ConsultaFicherosConservacion/src/bin/Debug"
 PORT=$(sed -n 's/.*key="Puerto" value="\([0-9]*\)".*/\1/p' "$TOOL/SqlLocalDB.exe.config")
 chmod +x "$TOOL/SqlLocalDB.exe"
 export PATH="$TOOL:$PATH" MONO_IOMAP=all
-if ! mono "$TOOL/SqlLocalDB.exe" info MSSQLLocalDB | grep "En ejecución" >/dev/null; then
-  mono "$TOOL/SqlLocalDB.exe" start MSSQLLocalDB > "${TMPDIR:-/tmp}/SqlLocalDB.log" 2>&1 &
-  sleep 2
-fi
+mono "$TOOL/SqlLocalDB.exe" create MSSQLLocalDB -s > /dev/null
 sed -i "s|connectionString=\"[^\"]*\"|connectionString=\"Data Source=127.0.0.1,$PORT;Initial Catalog=master;User ID=sa;Password=\"|" \
   "$APP/ConsultaFicherosConservacion.exe.config"
 cd "$APP"
