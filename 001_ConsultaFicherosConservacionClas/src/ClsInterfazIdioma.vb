@@ -11,6 +11,7 @@ Public Class ClsInterfazIdioma
                 Exit Sub
             Case Is = "IN"
 
+                _Idioma = "IN"
                 Exit Sub
             ' Any other code, including Nothing, falls back to ES.
             Case Else

@@ -864,13 +864,15 @@ Public Class ClsLg
                         Return "File Path"
                     Case V._Etiqueta_QuitarFichero
                         Return "Remove File"
+                    Case V._ClsLogMsg_NuevaInstancia
+                        Return "New Instance"
+                    Case V._ClsLogMsg_ProcesarFichero
+                        Return "Process File"
 
                 End Select
         End Select
         ' Reached when the chosen language branch has no Case for the key, or when _SetIdioma
         ' holds a value outside Idioma. The caller then gets Nothing rather than an empty string.
-        ' In the English branch this happens for _ClsLogMsg_NuevaInstancia and
-        ' _ClsLogMsg_ProcesarFichero, which have a Case only in the Spanish branch.
         Return Nothing
     End Function
 End Class

@@ -7,7 +7,7 @@ Public Class ClsMailOutlook
 
 
     ''' <summary>
-    ''' Opens an Outlook mail draft with the given subject, body and attachments. The draft is only
+    ''' Opens an Outlook mail draft with the given recipients, subject, body and attachments. The draft is only
     ''' shown to the user and never sent from here. Any exception returns False.
     ''' </summary>
     Public Function EnviarEmail(Adjuntos As List(Of String), Optional Destinos As List(Of String) = Nothing,
@@ -27,6 +27,7 @@ Public Class ClsMailOutlook
 
             With objMail
                 .Subject = Asunto.ToString
+                If Destinos IsNot Nothing Then .To = String.Join(";", Destinos)
                 ' Two blank lines always follow the message body.
                 .Body = (mensaje.ToString) & vbCrLf & vbCrLf
                 If Adjuntos IsNot Nothing Then

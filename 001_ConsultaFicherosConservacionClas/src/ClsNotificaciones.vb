@@ -124,7 +124,7 @@ Public Class ClsNotificaciones
         Dim DirectorioUnidades As String
         DirectorioUnidades = System.IO.Path.GetDirectoryName(Ruta)
 
-        If Not System.IO.Directory.Exists(DirectorioUnidades) Then
+        If Len(DirectorioUnidades) > 0 AndAlso Not System.IO.Directory.Exists(DirectorioUnidades) Then
             System.IO.Directory.CreateDirectory(DirectorioUnidades)
         End If
 

@@ -31,12 +31,12 @@ Public Class ClsTranformarXml
 
         Dim sw As StringWriter = New StringWriter()
 
+        'Aply xslt Transformation 
+        xslt.Transform(navigator, Nothing, sw)
+
         ' FileMode.Create overwrites an existing output file.
         Dim fs = New FileStream(FicheroOut, FileMode.Create)
         Dim sWriter = New StreamWriter(fs)
-
-        'Aply xslt Transformation 
-        xslt.Transform(navigator, Nothing, sw)
 
         sWriter.Write(sw.ToString())
         sWriter.Close()

@@ -145,8 +145,9 @@ Public Class ClsValidarFirma
                 End If
 
             Catch ex As Exception
-                ' resultado stays empty here, so ValidarFirmas shows the "no existe o es inválida"
+                ' resultado is emptied here, so ValidarFirmas shows the "no existe o es inválida"
                 ' text.
+                resultado = String.Empty
                 Return False
             End Try
 

@@ -1,7 +1,7 @@
 ' Stand-in for Outlook (Microsoft.Office.Interop.Outlook), a host program that is not rebuilt here.
 ' It holds only the members that ClsMailOutlook calls. CreateObject("Outlook.Application") finds
-' Application by its ProgId; the mail draft, on Display, writes its subject, body and attachment
-' paths to standard output instead of opening a window. Nothing is ever sent.
+' Application by its ProgId; the mail draft, on Display, writes its recipients, subject, body and
+' attachment paths to standard output instead of opening a window. Nothing is ever sent.
 Imports System.Collections.Generic
 Imports System.Runtime.InteropServices
 
@@ -15,6 +15,7 @@ Namespace Microsoft.Office.Interop.Outlook
     End Class
 
     Public Interface _MailItem
+        Property [To] As String
         Property Subject As String
         Property Body As String
         ReadOnly Property Attachments As Attachments
@@ -26,6 +27,7 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Private ReadOnly _Adjuntos As New Attachments()
 
+        Public Property [To] As String Implements _MailItem.To
         Public Property Subject As String Implements _MailItem.Subject
         Public Property Body As String Implements _MailItem.Body
 
@@ -37,6 +39,7 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Public Sub Display(Optional ByVal Modal As Object = Nothing) Implements _MailItem.Display
             Console.WriteLine("Outlook draft")
+            Console.WriteLine("To: " & [To])
             Console.WriteLine("Subject: " & Subject)
             Console.WriteLine("Body: " & Body)
             For Each adjunto As Attachment In _Adjuntos.Items
