@@ -60,6 +60,12 @@ Public Class PruebasAcciones
             Pulsar(f, "BtnGrabar")
             Assert.Equal(4, Vistos.Where(Function(v) v.StartsWith("El fichero Existe en el destino")).Count())
             Assert.Contains("1002", File.ReadAllText(Path.Combine(carpeta, "factura1002.xml")))
+            ' A link to a missing folder in place of one attachment: its copy fails after the invoices.
+            File.Delete(Path.Combine(carpeta, "albaran1001.pdf"))
+            Process.Start("ln", "-s /nonexistent/albaran1001.pdf " & Path.Combine(carpeta, "albaran1001.pdf")).WaitForExit()
+            Responder(ElegirCarpeta(carpeta), ResponderMensaje("No"), ResponderMensaje("No"), ResponderMensaje("Yes"))
+            Pulsar(f, "BtnGrabar")
+            Assert.Contains("No se han exportado los ficheros Seleccionados", Vistos)
         Finally
             f.Close()
             Directory.Delete(carpeta, True)

@@ -67,6 +67,10 @@ Public Class PruebasBusqueda
                  Poner(f, "cboIvas2", ">")
                  Poner(f, "txtIva2", "10")
              End Sub, "1002")
+        Caso(casos, Sub(f)
+                 Poner(f, "cmbFactura0", "=")
+                 Poner(f, "TxtFactura0", "1e3")
+             End Sub)
         Caso(casos, Sub(f) Marcar(f, "lvwImpuestos", "IGIC"), "1003")
         Caso(casos, Sub(f) Marcar(f, "lvwProveedores", "Papeleria Garcia"), "1001")
         Caso(casos, Sub(f)
@@ -200,6 +204,11 @@ Public Class PruebasBusqueda
             d.Format = DateTimePickerFormat.Short
             Llamar(d, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
             Assert.Equal(" ", d.CustomFormat)
+            Assert.Equal(DateTimePickerFormat.Custom, d.Format)
+            d.Format = DateTimePickerFormat.Short
+            Llamar(d, "OnKeyDown", New KeyEventArgs(Keys.Down))
+            Assert.Equal(DateTimePickerFormat.Short, d.Format)
+            Llamar(d, "OnKeyDown", New KeyEventArgs(Keys.Delete))
             Assert.Equal(DateTimePickerFormat.Custom, d.Format)
             Dim facturas As ListView = Ctl(Of ListView)(f, "LvFacturas")
             Ctl(Of TabControl)(f, "tabResultados").SelectTab(1)

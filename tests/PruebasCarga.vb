@@ -61,6 +61,8 @@ Public Class PruebasCarga
             Assert.Contains("ConservacionAlterada.zip", resultado)
             Assert.Contains("NoEsZip.zip", resultado)
             Assert.DoesNotContain("FICHEROS PROCESADOS", resultado.Replace("FICHEROS NO PROCESADOS", ""))
+            f.Cancelar = True
+            Assert.False(CBool(Llamar(f, "ProcesarFichero", Path.Combine(Datos, "Conservacion.zip"))))
             For Each tabla As String In Tablas
                 Assert.Empty(Filas("SELECT * FROM " & tabla))
             Next

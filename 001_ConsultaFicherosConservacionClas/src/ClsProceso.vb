@@ -10,9 +10,9 @@ Public Class ClsProceso
     End Sub
 
     ''' <summary>
-    ''' Twenty digits: the date, a 12-hour time and six fractional-second digits.
+    ''' Twenty digits: the date, a 24-hour time and six fractional-second digits.
     ''' </summary>
-    Private Const FormatoIdProceso As String = "yyyyMMddhhmmssffffff"
+    Private Const FormatoIdProceso As String = "yyyyMMddHHmmssffffff"
     Private _IdProceso As String
 
     Public ReadOnly Property IdProcesoActual() As String

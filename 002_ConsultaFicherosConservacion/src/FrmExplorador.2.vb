@@ -187,8 +187,8 @@ Partial Public Class FrmExplorador
                 ClsLog.Notificacion("Fichero Copiado", origen, destino)
             End If
 
-            ' Shuts down only when the viewer copy is absent and EnEjecucion() returns False.
-            If Not (File.Exists(destino) Or EnEjecucion()) Then
+            ' Shuts down when the viewer copy is absent or EnEjecucion() returns True.
+            If Not File.Exists(destino) Or EnEjecucion() Then
                 If Not File.Exists(destino) Then
                     MsgBox(_translator.Traduce(ClsLg.V._Error_NoExisteVisor), MsgBoxStyle.Critical)
                 End If
@@ -215,12 +215,11 @@ Partial Public Class FrmExplorador
             ' Comprobaciones previas y actualizaciones de Base de Datos
             restaurar = False
 
-            ' Any extra command-line argument sets restaurar. Only the first character is
-            ' compared, and one character never equals "restaurar". The relaunch below therefore
-            ' skips the LocalDB check.
+            ' The argument "restaurar", given by the relaunch below, sets restaurar, so the
+            ' relaunch skips the LocalDB check.
             If Environment.GetCommandLineArgs.Length > 1 Then
-                Dim restaurarCode As String = Environment.GetCommandLineArgs.ToString()
-                If Not LCase(restaurarCode(0).ToString) = "restaurar" Then
+                Dim restaurarCode As String = Environment.GetCommandLineArgs(1)
+                If LCase(restaurarCode) = "restaurar" Then
                     restaurar = True
                 End If
             End If
@@ -465,6 +464,7 @@ Partial Public Class FrmExplorador
 
             If lsv.Name = _objeto_LvAdjuntos Then
                 ficheroRuta = lsv.Items(lsv.FocusedItem.Index).SubItems(2).Text
+                dirTrabajo = Path.Combine(_DirectorioTemp, lsv.Items(lsv.FocusedItem.Index).SubItems(3).Text)
             End If
 
             ' A path containing "//" or "\\" is copied into the working folder first. The copy's
@@ -541,11 +541,15 @@ Partial Public Class FrmExplorador
                     .Visible = True
                     .Tag = 1
                     UltimoFicheroSeleccionado = Ruta
-                    resul = .DisplayFromFile(Ruta)
+                    resul = .DisplayFromFile(Ruta).ToString()
                     If Not resul = "FileNotFound" Then
 
                     Else
                         Ruta = _Fichero404
+                        ContGdViewer.Visible = False
+                        ContWbViewer.Dock = DockStyle.Fill
+                        ContWbViewer.Visible = True
+                        WebBrowser1.Navigate(Ruta)
                     End If
                     .ZoomIN()
                     .PdfDisplayFormField = False

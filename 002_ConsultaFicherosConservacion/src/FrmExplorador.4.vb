@@ -338,6 +338,7 @@ Partial Public Class FrmExplorador
             Proceso.Hide()
         End Try
 
+        Proceso.Dispose()
         Proceso = Nothing
     End Sub
 
@@ -421,7 +422,6 @@ Partial Public Class FrmExplorador
             Select Case e.Button
                 Case Windows.Forms.MouseButtons.Left
                     Dim f As DateTimePicker = sender
-                    f.Format = DateTimePickerFormat.Short
 
                     ' A picker blanked with the custom format " " shows almost no text, so a left
                     ' click on it restores the short format and fills in today's date. A picker
@@ -429,6 +429,7 @@ Partial Public Class FrmExplorador
                     If Len(f.Text) <= 2 Then
                         f.Value = Date.Today
                     End If
+                    f.Format = DateTimePickerFormat.Short
 
                 Case Windows.Forms.MouseButtons.Right
                     Dim f As DateTimePicker = sender
@@ -463,7 +464,7 @@ Partial Public Class FrmExplorador
     Private Sub TxtEmision1_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtEmision2.KeyDown, TxtRecepcion2.KeyDown, TxtRecepcion1.KeyDown, TxtEmision1.KeyDown
 
         Try
-            If Asc(e.KeyCode) = 52 Then
+            If e.KeyCode = Keys.Delete Then
                 Dim TextBox As DateTimePicker = sender
                 TextBox.Format = DateTimePickerFormat.Custom
                 TextBox.CustomFormat = " "

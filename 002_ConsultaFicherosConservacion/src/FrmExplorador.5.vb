@@ -49,7 +49,7 @@ Partial Public Class FrmExplorador
                     ' A True result only means no exception was thrown. Missing sources and
                     ' declined overwrites still count as success, so the success message can
                     ' appear when nothing was copied.
-                    If (CopiadoCorrectoAsubcarpetas Or CopiadoCorrectoAlDirAct) Then
+                    If (CopiadoCorrectoAsubcarpetas And CopiadoCorrectoAlDirAct) Then
                         MsgBox(_translator.Traduce(ClsLg.V._Msg_ExportacionExportados), MsgBoxStyle.Information)
                     Else
                         MsgBox(_translator.Traduce(ClsLg.V._Msg_NotExportacionExportados), MsgBoxStyle.Information)
@@ -129,6 +129,7 @@ Partial Public Class FrmExplorador
 
         Catch ex As Exception
             ' Any exception stops the loop. Files copied before it stay in the destination.
+            MsgBox(ex.Message, MsgBoxStyle.Information)
             Return False
         End Try
 

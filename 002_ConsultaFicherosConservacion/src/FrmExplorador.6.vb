@@ -83,6 +83,7 @@ Partial Public Class FrmExplorador
             ClsLog.Notificacion("Inicio de Proceso - Carga de Facturas", True)
 
             For Each Item As FacturasFactura In Facturas.Factura
+                If Cancelar Then Throw New OperationCanceledException()
                 Factura.Reset()
                 Impuesto.Reset()
                 Moneda = New ClsMoneda
@@ -211,7 +212,7 @@ Partial Public Class FrmExplorador
                     Impuesto.Reset()
                     Impuesto.baseImponible = 0.0
                     For xy As Integer = 0 To Item.Impuestos.Length - 1
-                        If Cancelar Then Exit For
+                        If Cancelar Then Throw New OperationCanceledException()
                         Try : Impuesto.NumArchivo = Factura.NumArchivo
                         Catch ex As Exception : Impuesto.NumArchivo = 0
                         End Try
@@ -237,7 +238,7 @@ Partial Public Class FrmExplorador
                         Catch ex As Exception : Impuesto.CuotaReq = 0
                         End Try
                         Try : Impuesto.TipoRec = Item.Impuestos(xy).RecEq
-                        Catch ex As Exception : Impuesto.CuotaReq = False
+                        Catch ex As Exception : Impuesto.TipoRec = 0
                         End Try
                         Impuesto.NormalizarImpuesto()
                         If Not InsertarImpuestos(Impuesto.NumArchivo, Impuesto.EmisorImp,
@@ -309,7 +310,7 @@ Partial Public Class FrmExplorador
                         For Each Fichero In arr
                             it += 1
                             Dim RutaAdjunto As String = RutaDentroDe(RutaProceso, Fichero)
-                            If RutaAdjunto IsNot Nothing AndAlso (Len(Trim(arrNames(it - 1)))) > 0 Then
+                            If Len(Trim(Fichero)) > 0 AndAlso RutaAdjunto IsNot Nothing AndAlso (Len(Trim(arrNames(it - 1)))) > 0 Then
                                 SqlInsertarAdjunto(Item.NumArchivo, arrNames(it - 1),
                                         RutaAdjunto, _Identificador)
                             End If

@@ -293,7 +293,7 @@ Partial Public Class FrmExplorador
 
             'TIPO IRPF.
             If Len(Trim(cboTipoIRPF.Text)) > 0 Then
-                strSQL &= " AND TipoIrpf = " & Trim(Str(Replace(cboTipoIRPF.Text, "%", "")))
+                strSQL &= " AND TipoIrpf = '" & ClsConversiones.CadenaToSQL(Trim(Replace(cboTipoIRPF.Text, "%", ""))) & "'"
             End If
 
             'CUOTA IRPF.
@@ -345,6 +345,7 @@ Partial Public Class FrmExplorador
 
         Catch ex As Exception
             ClsLog.Notificacion(ex.TargetSite.Name, ex.Source, ex.Message)
+            Throw
         End Try
 
         Return strSQL

@@ -6,12 +6,12 @@ Partial Public Class FrmExplorador
     Inherits Form
 
     Private Function Exportar() As Boolean
+        Dim dtrFacturas As SqlClient.SqlDataReader = Nothing
 
         Try
             'Cabecera Informe
             Dim FechaVisualizacion As Date = Nothing
             Dim Concepto As String = String.Empty
-            Dim dtrFacturas As SqlClient.SqlDataReader
             Dim intFila As Integer = 0
             Dim intFilaTabla As Integer = 0
             Dim intItem As Integer = 0
@@ -191,6 +191,7 @@ Partial Public Class FrmExplorador
             EstadoInterfaz(EstadosInterfaz.BusquedaOff)
             Return True
         Catch ex As Exception
+            If dtrFacturas IsNot Nothing Then dtrFacturas.Close()
             EstadoInterfaz(EstadosInterfaz.BusquedaOff)
             Return False
         End Try
@@ -409,7 +410,7 @@ Partial Public Class FrmExplorador
             End If
             Case FuncionesGdViewer.SetZoomFitViewer
                 If CLng(GdViewer.Tag) <> 0 Then
-                    GdViewer.SetZoomHeightViewer()
+                    GdViewer.SetZoomFitViewer()
                 End If
             Case FuncionesGdViewer.Total
                 If CLng(GdViewer.Tag) <> 0 Then

@@ -61,8 +61,8 @@ Partial Public Class FrmExplorador
     ''' This uses the same "description|pattern" form, limiting the dialog to .xlsx files.
     ''' </summary>
     Private Const _Config_FiltroVentanaDialogoXlsx = "Fichero de Conservación .xlsx (*.xlsx)|*.xlsx"
-    Private Const _Config_FormatoFicheroSalida As String = "yyyyMMddhhmmssff"
-    Private Const _Config_FormatoFicheroDescarga As String = "yyyyMMddhh"
+    Private Const _Config_FormatoFicheroSalida As String = "yyyyMMddHHmmssff"
+    Private Const _Config_FormatoFicheroDescarga As String = "yyyyMMddHH"
     Private Const _config_NombreVisor As String = "MiniVisor.xslt"
     Private Const _config_PrefijoFicheroTransf As String = "visor_"
     ''' <summary>

@@ -156,13 +156,13 @@ Partial Public Class FrmExplorador
             Dim operador2 As String = OperadorSql(cboIvas2)
 
             If operador0 <> "" And IsNumeric(txtBaseImp.Text) Then
-                FiltroSqlImpuestos &= " AND " & _Config_BaseImp & operador0 & CLng(ClsConversiones.DecimalesToSQL(txtBaseImp.Text))
+                FiltroSqlImpuestos &= " AND " & _Config_BaseImp & operador0 & ClsConversiones.DecimalesToSQL(txtBaseImp.Text)
             End If
             If operador1 <> "" And IsNumeric(txtCuotaImp.Text) Then
-                FiltroSqlImpuestos &= " AND " & _Config_CuotaImp & operador1 & CLng(ClsConversiones.DecimalesToSQL(txtCuotaImp.Text))
+                FiltroSqlImpuestos &= " AND " & _Config_CuotaImp & operador1 & ClsConversiones.DecimalesToSQL(txtCuotaImp.Text)
             End If
             If operador2 <> "" And IsNumeric(txtIva2.Text) Then
-                FiltroSqlImpuestos &= " AND " & _Config_TxtIva2 & operador2 & CLng(ClsConversiones.DecimalesToSQL(txtIva2.Text))
+                FiltroSqlImpuestos &= " AND " & _Config_TxtIva2 & operador2 & ClsConversiones.DecimalesToSQL(txtIva2.Text)
             End If
             FiltroSqlImpuestos &= ")"
         Else
@@ -433,7 +433,7 @@ Partial Public Class FrmExplorador
             Application.DoEvents()
         Next
 
-        If Len(item) > 2 Then
+        If Len(item) > 0 Then
             If item.Substring(item.Length - 1) = "," Then
                 item = item.Substring(0, item.Length - 1)
             End If
