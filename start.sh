@@ -5,7 +5,7 @@ set -e
 cd "$(dirname "$0")"
 dotnet build ConsultaFicherosConservacion.slnx -nologo -v q > /dev/null || exit 1
 TOOL="$PWD/stubs/SqlLocalDB/bin/Debug"
-APP="$PWD/002_ConsultaFicherosConservacion/src/bin/Debug"
+APP="$PWD/ConsultaFicherosConservacion/bin/Debug"
 PORT=$(sed -n 's/.*key="Puerto" value="\([0-9]*\)".*/\1/p' "$TOOL/SqlLocalDB.exe.config")
 chmod +x "$TOOL/SqlLocalDB.exe"
 export PATH="$TOOL:$PATH" MONO_IOMAP=all
