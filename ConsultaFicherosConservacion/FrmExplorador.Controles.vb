@@ -97,37 +97,37 @@ Partial Public Class FrmExplorador
 
     Public Sub CargarEtiquetas()
         Try
-            gbBasesImp.Text = _translator.Traduce(81)
-            gbEntidades.Text = _translator.Traduce(82)
-            lblNumero.Text = _translator.Traduce(63)
-            lblCifNif.Text = _translator.Traduce(64)
-            lblFactura1.Text = _translator.Traduce(65)
-            lblNumArchivo.Text = _translator.Traduce(66)
-            lblEmision1.Text = _translator.Traduce(67)
-            lblEmision2.Text = _translator.Traduce(68)
-            lblRecepcion1.Text = _translator.Traduce(70)
-            lblRecepcion2.Text = _translator.Traduce(71)
-            lblClaseIRPF.Text = _translator.Traduce(69)
-            lblFactura0.Text = _translator.Traduce(72)
-            lblMoneda.Text = _translator.Traduce(73)
-            lblIvas0.Text = _translator.Traduce(74)
-            lblIvas1.Text = _translator.Traduce(76)
-            lblRecargo.Text = _translator.Traduce(77)
-            lblIvas2.Text = _translator.Traduce(78)
+            gbBasesImp.Text = _translator.Traduce(ClsLg.V._texto_lblBasesImp)
+            gbEntidades.Text = _translator.Traduce(ClsLg.V._texto_lblEntidades)
+            lblNumero.Text = _translator.Traduce(ClsLg.V._texto_lblNumero)
+            lblCifNif.Text = _translator.Traduce(ClsLg.V._texto_lblCifNif)
+            lblFactura1.Text = _translator.Traduce(ClsLg.V._texto_lblTotalFactura)
+            lblNumArchivo.Text = _translator.Traduce(ClsLg.V._texto_lblNumeroArchivo)
+            lblEmision1.Text = _translator.Traduce(ClsLg.V._texto_lblFemision)
+            lblEmision2.Text = _translator.Traduce(ClsLg.V._texto_lblFeHasta)
+            lblRecepcion1.Text = _translator.Traduce(ClsLg.V._texto_lblFrDesde)
+            lblRecepcion2.Text = _translator.Traduce(ClsLg.V._texto_lblFrHasta)
+            lblClaseIRPF.Text = _translator.Traduce(ClsLg.V._texto_lblClaseIrpf)
+            lblFactura0.Text = _translator.Traduce(ClsLg.V._texto_lblCuotaIRPF)
+            lblMoneda.Text = _translator.Traduce(ClsLg.V._texto_lblMoneda)
+            lblIvas0.Text = _translator.Traduce(ClsLg.V._texto_lblBaseImp)
+            lblIvas1.Text = _translator.Traduce(ClsLg.V._texto_lblCuotaImp)
+            lblRecargo.Text = _translator.Traduce(ClsLg.V._texto_lblRequi)
+            lblIvas2.Text = _translator.Traduce(ClsLg.V._texto_lblCuotaReqEq)
 
-            btnBuscarFacturas.Text = _translator.Traduce(79)
-            btnLimpiarCamposBusqueda.Text = _translator.Traduce(80)
-            lblTipoIRPF.Text = _translator.Traduce(75)
-            lblImpuesto.Text = _translator.Traduce(83)
+            btnBuscarFacturas.Text = _translator.Traduce(ClsLg.V._texto_btnBuscar)
+            btnLimpiarCamposBusqueda.Text = _translator.Traduce(ClsLg.V._texto_btnLimpiar)
+            lblTipoIRPF.Text = _translator.Traduce(ClsLg.V._texto_lblTipo)
+            lblImpuesto.Text = _translator.Traduce(ClsLg.V._texto_impuesto)
 
-            BtnAbrirXml.Text = _translator.Traduce(116)
-            BtnNuevo.Text = _translator.Traduce(112)
+            BtnAbrirXml.Text = _translator.Traduce(ClsLg.V._Etiqueta_AbrirXml)
+            BtnNuevo.Text = _translator.Traduce(ClsLg.V._Etiqueta_Nuevo)
 
-            TabPage1.Text = _translator.Traduce(113)
-            TabPage2.Text = _translator.Traduce(114)
-            TabPage3.Text = _translator.Traduce(115)
+            TabPage1.Text = _translator.Traduce(ClsLg.V._Etiqueta_Condiciones)
+            TabPage2.Text = _translator.Traduce(ClsLg.V._Etiqueta_Resultados)
+            TabPage3.Text = _translator.Traduce(ClsLg.V._Etiqueta_FicherosAbiertos)
 
-            BtnQuitarSeleccion.Text = _translator.Traduce(132)
+            BtnQuitarSeleccion.Text = _translator.Traduce(ClsLg.V._Etiqueta_QuitarFichero)
 
         Catch ex As Exception
             ClsLog.Notificacion(ex.TargetSite.Name, ex.Source, ex.Message)
@@ -164,7 +164,7 @@ Partial Public Class FrmExplorador
             Else
                 ' The message is shown only when the mail send reports failure. Exceptions are
                 ' logged instead.
-                MsgBox(_translator.Traduce(106), MsgBoxStyle.Information)
+                MsgBox(_translator.Traduce(ClsLg.V._Error_Exportacionoutlook), MsgBoxStyle.Information)
                 EstadoInterfaz(EstadosInterfaz.BusquedaOff)
                 Return False
             End If
@@ -448,8 +448,8 @@ Partial Public Class FrmExplorador
 
     Private Sub TxtEmision1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtEmision2.KeyPress, TxtRecepcion2.KeyPress, TxtRecepcion1.KeyPress, TxtEmision1.KeyPress
         Try
-            ' Escape (code 27) blanks the date the same way a right click does.
-            If Asc(e.KeyChar) = 27 Then
+            ' Escape blanks the date the same way a right click does.
+            If Asc(e.KeyChar) = Keys.Escape Then
                 Dim TextBox As DateTimePicker = sender
                 TextBox.Format = DateTimePickerFormat.Custom
                 TextBox.CustomFormat = " "
@@ -488,8 +488,8 @@ Partial Public Class FrmExplorador
 
 
     Private Sub LvFacturas_KeyPress(sender As Object, e As KeyPressEventArgs) Handles LvFacturas.KeyPress
-        ' Enter (code 13) runs the same handler as a selection change.
-        If Asc(e.KeyChar) = 13 Then
+        ' Enter runs the same handler as a selection change.
+        If Asc(e.KeyChar) = Keys.Enter Then
             Call Listview_SelectedIndexChanged(sender, e)
         End If
     End Sub

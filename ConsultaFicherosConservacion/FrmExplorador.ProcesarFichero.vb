@@ -171,7 +171,7 @@ Partial Public Class FrmExplorador
                     Factura.Entidad = String.Empty
                 End Try
                 Try
-                    If (Item.Tipo = 0) Then
+                    If (Item.Tipo = FacturasFacturaTipo.Emitida) Then
                         Factura.Tipo = _translator.Traduce(ClsLg.V._Tipo_Factura_Emitida)
                     Else
                         Factura.Tipo = _translator.Traduce(ClsLg.V._Tipo_Factura_Recibida)
