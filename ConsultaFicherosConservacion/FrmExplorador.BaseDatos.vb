@@ -1,6 +1,4 @@
-Imports System.Runtime.Remoting.Channels
 Imports System.Text
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement.ToolBar
 Imports GdPicture9
 Imports ConsultaFicherosConservacionClases
 

@@ -1,6 +1,5 @@
 Imports System.Data.SqlClient
 Imports System.IO
-Imports ConsultaFicherosConservacionClases.Constantes
 Imports ConsultaFicherosConservacionClases.ClsConversiones
 
 Partial Public Class FrmExplorador

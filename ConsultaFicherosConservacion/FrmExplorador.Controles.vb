@@ -1,4 +1,3 @@
-Imports GdPicture
 Imports ConsultaFicherosConservacionClases
 Imports System.Drawing.Printing
 Imports System.Data.SqlClient

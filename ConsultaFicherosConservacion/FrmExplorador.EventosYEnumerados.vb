@@ -1,9 +1,5 @@
 Imports ConsultaFicherosConservacionClases
-Imports ConsultaFicherosConservacionClases.Busquedas
 Imports GdPicture9
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement.CreditsLink
-Imports GdPicture9.VectorDrawing
-Imports GdPicture9.Test
 Partial Public Class FrmExplorador
     Inherits System.Windows.Forms.Form
 

@@ -1,8 +1,6 @@
 Imports System.IO
 Imports System.Text
 Imports ConsultaFicherosConservacionClases
-Imports GdPicture.NET
-Imports GdPicture.NET.Annotations
 
 Partial Public Class FrmExplorador
     Inherits Form

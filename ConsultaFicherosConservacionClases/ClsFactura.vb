@@ -1,5 +1,4 @@
 Imports AccesoDatos
-Imports ValidarFirma
 
 ''' <summary>
 ''' Clase que se utiliza guardar las Facturas de la lista XML

@@ -1,5 +1,4 @@
 Imports AccesoDatos
-Imports ValidarFirma
 
 ''' <summary>
 ''' Clase para almacenar los datos de los impuestos de las facturas con el objetivo de calcular los totales
