@@ -416,28 +416,26 @@ Partial Public Class FrmExplorador
     ''' returns "".
     ''' </summary>
     Private Function GetListViewItemsCheckeados(ByVal objeto As ListView) As String
-        Dim list As String = String.Empty
-        Dim Checketeados As ListView.CheckedListViewItemCollection = objeto.CheckedItems
+        Dim Checkeados As ListView.CheckedListViewItemCollection = objeto.CheckedItems
 
-        Dim item As String = String.Empty
+        Dim lista As String = String.Empty
 
-        For Each obj As Object In Checketeados
-            Dim item_ As ListViewItem = CType(obj, ListViewItem)
-            If item_.Checked Then
-                item = item & obj.Text & ","
+        For Each item As ListViewItem In Checkeados
+            If item.Checked Then
+                lista = lista & item.Text & ","
             End If
             ' Processes pending window messages on each item, so other event handlers can run
             ' before the loop ends.
             Application.DoEvents()
         Next
 
-        If Len(item) > 0 Then
-            If item.Substring(item.Length - 1) = "," Then
-                item = item.Substring(0, item.Length - 1)
+        If Len(lista) > 0 Then
+            If lista.Substring(lista.Length - 1) = "," Then
+                lista = lista.Substring(0, lista.Length - 1)
             End If
         End If
 
-        Return item
+        Return lista
 
     End Function
 

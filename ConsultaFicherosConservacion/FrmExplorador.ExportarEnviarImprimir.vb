@@ -11,9 +11,9 @@ Partial Public Class FrmExplorador
         Try
             'Cabecera Informe
             Dim FechaVisualizacion As Date = Nothing
-            Dim Concepto As String = String.Empty
+            Dim Consulta As String = String.Empty
             Dim intFila As Integer = 0
-            Dim intFilaTabla As Integer = 0
+            Dim intColumna As Integer = 0
             Dim intItem As Integer = 0
 
             '' Estados
@@ -35,15 +35,15 @@ Partial Public Class FrmExplorador
                 Exit Function
             End If
 
-            Concepto = _consulta_ExportarExcel
+            Consulta = _consulta_ExportarExcel
 
             ' The checked archive numbers are joined into an IN list. ORDER BY has to be appended
             ' after this WHERE clause, so the three pieces must be concatenated in this order.
-            Concepto = Concepto & " where f.NumArchivo in (" & GetListViewItemsCheckeados(LvFacturas) & ") "
+            Consulta = Consulta & " where f.NumArchivo in (" & GetListViewItemsCheckeados(LvFacturas) & ") "
 
-            Concepto = Concepto & " ORDER BY  f.NumArchivo"
+            Consulta = Consulta & " ORDER BY  f.NumArchivo"
 
-            dtrFacturas = AccesoDatos.EjecutaConsultaReader(Concepto)
+            dtrFacturas = AccesoDatos.EjecutaConsultaReader(Consulta)
 
             ''Cabecera
             Excel.SetMerge("B1", "Q1", _translator.Traduce(ClsLg.V._CampoInforme_Titulo), ClsExcel.Alineacion.Centro)
@@ -56,37 +56,37 @@ Partial Public Class FrmExplorador
             intFila = 4
             ' Columns 2 to 18 default to width 12. Columns 4 and 8 are widened to 40 after that
             ' default. Column 18 gets a width but no header.
-            For intFilaTabla = 2 To 18
-                Excel.SetWidthPorDefecto(intFilaTabla, 12)
+            For intColumna = 2 To 18
+                Excel.SetWidthPorDefecto(intColumna, 12)
 
-                If intFilaTabla = 2 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_NArchivo), True)
-                If intFilaTabla = 3 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_NFactura), True)
-                If intFilaTabla = 4 Then
-                    Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_Entidad), True)
-                    Excel.SetWidthPorDefecto(intFilaTabla, 40)
+                If intColumna = 2 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_NArchivo), True)
+                If intColumna = 3 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_NFactura), True)
+                If intColumna = 4 Then
+                    Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_Entidad), True)
+                    Excel.SetWidthPorDefecto(intColumna, 40)
                 End If
-                If intFilaTabla = 5 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CifNif), True)
-                If intFilaTabla = 6 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipodeFact), True)
-                If intFilaTabla = 7 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_FEmision), True)
-                If intFilaTabla = 8 Then
-                    Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_Concepto), True)
-                    Excel.SetWidthPorDefecto(intFilaTabla, 40)
+                If intColumna = 5 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_CifNif), True)
+                If intColumna = 6 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_TipodeFact), True)
+                If intColumna = 7 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_FEmision), True)
+                If intColumna = 8 Then
+                    Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_Concepto), True)
+                    Excel.SetWidthPorDefecto(intColumna, 40)
                 End If
 
-                If intFilaTabla = 9 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_BaseImponible), True)
-                If intFilaTabla = 10 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipoIVA), True)
-                If intFilaTabla = 11 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CuotaIVA), True)
-                If intFilaTabla = 12 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipoREq), True)
-                If intFilaTabla = 13 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CuotaREQ), True)
-                If intFilaTabla = 14 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_ClaseIRPF), True)
-                If intFilaTabla = 15 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_TipoIRPF), True)
-                If intFilaTabla = 16 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_CuotaIRPF), True)
-                If intFilaTabla = 17 Then Excel.SetTexto(intFila, intFilaTabla, _translator.Traduce(ClsLg.V._CampoInforme_Total), True)
+                If intColumna = 9 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_BaseImponible), True)
+                If intColumna = 10 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_TipoIVA), True)
+                If intColumna = 11 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_CuotaIVA), True)
+                If intColumna = 12 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_TipoREq), True)
+                If intColumna = 13 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_CuotaREQ), True)
+                If intColumna = 14 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_ClaseIRPF), True)
+                If intColumna = 15 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_TipoIRPF), True)
+                If intColumna = 16 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_CuotaIRPF), True)
+                If intColumna = 17 Then Excel.SetTexto(intFila, intColumna, _translator.Traduce(ClsLg.V._CampoInforme_Total), True)
             Next
 
             '' Cosumimos la consulta
             intFila = 4
-            intFilaTabla = 2
+            intColumna = 2
             ' Each pass of For Each moves the reader to its next row, and dtrFacturas(...) reads
             ' the fields of that current row. The first data row lands in row 5, under the header
             ' in row 4.

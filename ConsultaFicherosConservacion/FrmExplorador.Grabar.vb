@@ -15,15 +15,15 @@ Partial Public Class FrmExplorador
 
 
             Dim ConfDirectorioFacturasCopiar As FolderBrowserDialog
-            Dim CopiadoCorrectoAsubcarpetas As Boolean = False
-            Dim CopiadoCorrectoAlDirAct As Boolean = False
+            Dim CopiadoCorrectoFacturas As Boolean = False
+            Dim CopiadoCorrectoAdjuntos As Boolean = False
 
 
             ' Every exit path, including the Catch, must restore BusquedaOff so the interface is
             ' not left in search mode.
             EstadoInterfaz(EstadosInterfaz.BusquedaOn)
 
-            Dim EstadoDialee As DialogResult
+            Dim EstadoDialogo As DialogResult
 
             If LvFacturas.CheckedItems.Count = 0 Then
                 EstadoInterfaz(EstadosInterfaz.BusquedaOff)
@@ -35,21 +35,21 @@ Partial Public Class FrmExplorador
 
                 ConfDirectorioFacturasCopiar = New FolderBrowserDialog
 
-                EstadoDialee = ConfDirectorioFacturasCopiar.ShowDialog
+                EstadoDialogo = ConfDirectorioFacturasCopiar.ShowDialog
                 ' Cancelling the dialog returns False without showing a message.
-                If EstadoDialee = DialogResult.OK Then
+                If EstadoDialogo = DialogResult.OK Then
                     ' Both lists copy into the same chosen folder by file name only. Column 10
                     ' holds the invoice path and column 2 the attachment path; a repeated name
                     ' causes an overwrite prompt.
-                    If CopiarRutaListviewDirectorio(ConfDirectorioFacturasCopiar, LvFacturas, 10) Then CopiadoCorrectoAsubcarpetas = True
+                    If CopiarRutaListviewDirectorio(ConfDirectorioFacturasCopiar, LvFacturas, 10) Then CopiadoCorrectoFacturas = True
 
-                    If CopiarRutaListviewDirectorio(ConfDirectorioFacturasCopiar, LvAdjuntos, 2) Then CopiadoCorrectoAlDirAct = True
+                    If CopiarRutaListviewDirectorio(ConfDirectorioFacturasCopiar, LvAdjuntos, 2) Then CopiadoCorrectoAdjuntos = True
 
 
                     ' A True result only means no exception was thrown. Missing sources and
                     ' declined overwrites still count as success, so the success message can
                     ' appear when nothing was copied.
-                    If (CopiadoCorrectoAsubcarpetas And CopiadoCorrectoAlDirAct) Then
+                    If (CopiadoCorrectoFacturas And CopiadoCorrectoAdjuntos) Then
                         MsgBox(_translator.Traduce(ClsLg.V._Msg_ExportacionExportados), MsgBoxStyle.Information)
                     Else
                         MsgBox(_translator.Traduce(ClsLg.V._Msg_NotExportacionExportados), MsgBoxStyle.Information)

@@ -520,8 +520,8 @@ Partial Public Class FrmExplorador
 
     Private Sub SeleccionFichero(ByVal Ruta As String, ByVal tipo As TipoFichero)
         Dim dirTrabajo As String = Nothing
-        Dim ficherHtml As String = Nothing
-        Dim ficherTemporalXml As String = Nothing
+        Dim ficheroHtml As String = Nothing
+        Dim ficheroTemporalXml As String = Nothing
         Dim resul As String = Nothing
 
         Dim Xml As ClsTranformarXml
@@ -575,18 +575,18 @@ Partial Public Class FrmExplorador
 
                 ' Fichero temporal
                 dirTrabajo = Path.GetDirectoryName(Ruta)
-                ficherTemporalXml = _config_PrefijoFicheroTransf & Path.GetFileName(Ruta)
+                ficheroTemporalXml = _config_PrefijoFicheroTransf & Path.GetFileName(Ruta)
                 ' The HTML file sits beside the XML. For example, "C:\w\fac.xml" becomes "C:\w\" &
                 ' prefix & "fac.xml" & the HTML extension.
-                ficherHtml = Path.Combine(dirTrabajo, (ficherTemporalXml & _Config_ExtensionHTML))
+                ficheroHtml = Path.Combine(dirTrabajo, (ficheroTemporalXml & _Config_ExtensionHTML))
 
                 If File.Exists(Ruta) Then
                     UltimoFicheroSeleccionado = Ruta
                     ' Conversion runs only when no HTML exists yet. A changed XML keeps showing
                     ' its old rendering until that HTML file is deleted.
-                    If Not File.Exists(ficherHtml) Then
+                    If Not File.Exists(ficheroHtml) Then
                         Xml = New ClsTranformarXml()
-                        Xml.TransformarXml(Ruta, ficherHtml)
+                        Xml.TransformarXml(Ruta, ficheroHtml)
                         Xml = Nothing
                     End If
                 End If
@@ -595,7 +595,7 @@ Partial Public Class FrmExplorador
                 ContGdViewer.Visible = False
                 ContWbViewer.Visible = True
                 BtnAbrirXml.Visible = True
-                WebBrowser1.Navigate(ficherHtml)
+                WebBrowser1.Navigate(ficheroHtml)
 
                 ' If the XML is missing, this second navigation replaces the one to the HTML with
                 ' the not-found page.

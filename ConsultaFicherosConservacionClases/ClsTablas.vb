@@ -11,18 +11,18 @@ Public Class ClsTablas
     ''' </summary>
     Public Shared Function TotalFacturasDb() As Long
         Dim conn As New AccesoDatos.LocalDB
-        Dim weder = conn.EjecutaConsultaReader("Select count(*) As cuenta from Facturas")
+        Dim lector = conn.EjecutaConsultaReader("Select count(*) As cuenta from Facturas")
         Dim cuenta As Long = 0
-        If weder.HasRows Then
-            For Each reg In weder
+        If lector.HasRows Then
+            For Each reg In lector
                 cuenta = CLng(reg("cuenta").ToString)
             Next
         End If
-        weder.Close()
+        lector.Close()
         conn.Desconectar()
         conn.Dispose()
         conn = Nothing
-        weder = Nothing
+        lector = Nothing
         Return cuenta
     End Function
 

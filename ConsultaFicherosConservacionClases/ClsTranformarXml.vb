@@ -15,7 +15,7 @@ Public Class ClsTranformarXml
     ''' exist. Exceptions reach the caller, and success always returns True.
     ''' </summary>
     Public Function TransformarXml(FicheroIn As String, FicheroOut As String) As Boolean
-        Dim NombreXlst As String = Path.Combine(_DirectorioTemp, _NombreVisor)
+        Dim NombreXslt As String = Path.Combine(_DirectorioTemp, _NombreVisor)
 
 
         Dim xmldoc As XmlDocument = New XmlDocument()
@@ -26,7 +26,7 @@ Public Class ClsTranformarXml
 
 
         Dim xslt As XslTransform = New XslTransform()
-        xslt.Load(NombreXlst)
+        xslt.Load(NombreXslt)
 
 
         Dim sw As StringWriter = New StringWriter()
@@ -47,7 +47,7 @@ Public Class ClsTranformarXml
         navigator = Nothing
         xslt = Nothing
         sw = Nothing
-        NombreXlst = Nothing
+        NombreXslt = Nothing
         fs = Nothing
         sWriter = Nothing
 

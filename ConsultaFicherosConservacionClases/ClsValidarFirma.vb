@@ -31,7 +31,7 @@ Public Class ClsValidarFirma
             Dim i As Integer
             Dim bolFirmas As Boolean = False
             Dim bolSeleccionadas As Boolean = False
-            Dim CifEmpresa As String = String.Empty
+            Dim RutaDocumento As String = String.Empty
             Dim Nombre As String = String.Empty
             Dim extension As String = String.Empty
             Dim mensajefirma As String = String.Empty
@@ -41,14 +41,14 @@ Public Class ClsValidarFirma
             If objeto.Items.Count > 0 Then
                 For i = 0 To objeto.Items.Count - 1
                     If objeto.Items(i).Checked Then
-                        CifEmpresa = objeto.Items(i).SubItems(indice).Text
+                        RutaDocumento = objeto.Items(i).SubItems(indice).Text
                         Nombre = objeto.Items(i).SubItems(0).Text
                         ' Compares the last four characters case-insensitively. A value shorter
                         ' than four characters throws, which ends the loop with False.
-                        extension = CifEmpresa.Substring(CifEmpresa.Length - 4).ToLower
+                        extension = RutaDocumento.Substring(RutaDocumento.Length - 4).ToLower
                         If extension = _Config_ExtensionXML Then
                             bolSeleccionadas = True
-                            bolFirmas = ValidarFirma(CifEmpresa, mensajefirma)
+                            bolFirmas = ValidarFirma(RutaDocumento, mensajefirma)
                             If Len(Trim(mensajefirma)) > 0 Then
                                 ' The subject's comma-separated parts are shown one per line.
                                 MensajeSalida = mensajefirma.Split(CChar(","))
@@ -122,8 +122,8 @@ Public Class ClsValidarFirma
                 resultado = String.Empty
                 ' When neither element exists, elemento is Nothing and the inner catch returns
                 ' False.
-                Dim xCert3 As New X509Certificate2(FromBase64String(elemento.InnerXml))
-                resultado = LTrim(Trim(xCert3.Subject))
+                Dim Certificado As New X509Certificate2(FromBase64String(elemento.InnerXml))
+                resultado = LTrim(Trim(Certificado.Subject))
 
 
                 msg = String.Empty
@@ -133,7 +133,7 @@ Public Class ClsValidarFirma
 
                     msg = UCase(_Msg_FirmaDigitalAceptada) & vbCrLf
 
-                    resultado = msg & xCert3.Subject
+                    resultado = msg & Certificado.Subject
                     ValidarFirma = True
                 Else
                     msg = String.Empty
