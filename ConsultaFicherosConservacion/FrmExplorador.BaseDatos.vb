@@ -35,7 +35,6 @@ Partial Public Class FrmExplorador
         Try
             Dim sqlEntidades As String = String.Empty
             Dim primeraEntidad As Boolean = True
-            Dim sumatorioImportes As Double = 0.0
 
             For Each item As ListViewItem In lvwProveedores.Items
                 If item.Checked Then
@@ -308,7 +307,7 @@ Partial Public Class FrmExplorador
 
             cSQL = cSQL & ")"
 
-            Dim WK As Integer = AccesoDatos.EjecutaConsulta(cSQL)
+            AccesoDatos.EjecutaConsulta(cSQL)
 
             Return True
 
@@ -358,7 +357,7 @@ Partial Public Class FrmExplorador
 
             cSQL = cSQL & ")"
 
-            Dim WK As Integer = AccesoDatos.EjecutaConsulta(cSQL)
+            AccesoDatos.EjecutaConsulta(cSQL)
 
             Return True
 

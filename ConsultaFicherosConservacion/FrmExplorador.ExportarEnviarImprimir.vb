@@ -10,11 +10,9 @@ Partial Public Class FrmExplorador
 
         Try
             'Cabecera Informe
-            Dim FechaVisualizacion As Date = Nothing
             Dim Consulta As String = String.Empty
             Dim intFila As Integer = 0
             Dim intColumna As Integer = 0
-            Dim intItem As Integer = 0
 
             '' Estados
             EstadoInterfaz(EstadosInterfaz.BusquedaOn)
@@ -208,10 +206,6 @@ Partial Public Class FrmExplorador
             Dim lstMailSend As List(Of String)
             Dim enviar As Boolean = False
             Dim intRow As Integer
-            Dim HayAdjunto As Boolean = False
-            Dim Identificador As String = String.Empty
-            Dim Ruta As String = String.Empty
-            Dim Usuario As String = String.Empty
             Dim Fichero As String = String.Empty
 
 
@@ -341,8 +335,6 @@ Partial Public Class FrmExplorador
     ''' most actions check it first.
     ''' </summary>
     Private Sub GdViewerAccion(ByVal Funcion As FuncionesGdViewer)
-        Dim fileStream As IO.Stream = Nothing
-
         ' _intZoom is reset on every action. Only Area leaves it at 1, marking area-selection
         ' zoom.
         _intZoom = 0

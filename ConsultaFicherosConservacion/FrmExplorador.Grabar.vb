@@ -93,21 +93,16 @@ Partial Public Class FrmExplorador
             Dim RutaOrigen As String = Nothing
             Dim RutaDestino As String = Nothing
             Dim nombreFichero As String = Nothing
-            Dim FicherosSobrescritos As Boolean = False
 
             Dim ficherosListView As ListView.CheckedListViewItemCollection = objeto.CheckedItems
 
-            For Each Fichero In ficherosListView
-
-                Dim item As ListViewItem = CType(Fichero, ListViewItem)
+            For Each item As ListViewItem In ficherosListView
 
                 ' If an item has fewer sub-items than indiceDeRuta, this throws and the whole list
                 ' reports False.
                 RutaOrigen = item.SubItems(indiceDeRuta).Text
                 nombreFichero = Path.GetFileName(RutaOrigen) 'Obtengo el nombre del fichero a copiar
                 RutaDestino = Path.Combine(Guardar.SelectedPath, nombreFichero) 'compruebo si existe en el equipo de destino
-
-                nombreFichero = Path.GetFileName(RutaOrigen) 'obtengo el nombre del fichero origen
 
                 ' A source file that no longer exists is skipped without any notice.
                 If File.Exists(RutaOrigen) Then 'compruebo si el fichero origen existe 
@@ -116,7 +111,6 @@ Partial Public Class FrmExplorador
                         ' next item.
                         If MsgBox(_translator.Traduce(ClsLg.V._Msg_FicheroExisteDestino) & vbCrLf & RutaOrigen, MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                             File.Copy(RutaOrigen, RutaDestino, True)
-                            FicherosSobrescritos = True
                         End If
                     Else
                         File.Copy(RutaOrigen, RutaDestino, True)

@@ -153,7 +153,6 @@ Partial Public Class FrmExplorador
         Try
             Dim origen As String = String.Empty
             Dim destino As String = String.Empty
-            Dim index As Integer = 0
 
             LvFacturas.View = View.Details
             LvAdjuntos.View = View.Details

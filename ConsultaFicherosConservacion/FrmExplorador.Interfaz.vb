@@ -242,7 +242,7 @@ Partial Public Class FrmExplorador
                     IndiceFicheros += 1
 
                     BarraProgreso(0, openFileDialog1.FileNames.Count, IndiceFicheros, oFichero, "",
-                                  (CStr(IndiceFicheros) & "/" & openFileDialog1.FileNames.Count))
+                                  (IndiceFicheros & "/" & openFileDialog1.FileNames.Count))
 
                     ProcesarFichero(oFichero)
 
@@ -267,7 +267,6 @@ Partial Public Class FrmExplorador
 
     Private Sub CargarMensajes()
         Dim FrmMensaje As VentanaMensajes
-        Dim strInicio As String = String.Empty
 
         Try
             ' The dialog appears only when at least one file succeeded or failed. The OK section
@@ -311,7 +310,6 @@ Partial Public Class FrmExplorador
         End Try
 
         FrmMensaje = Nothing
-        strInicio = Nothing
     End Sub
 
     Private Sub BuscarFacturas()
@@ -460,7 +458,6 @@ Partial Public Class FrmExplorador
             EstadoInterfaz(EstadosInterfaz.BusquedaOn)
 
             Dim FrmMensaje As VentanaMensajes
-            Dim strInicio As String = String.Empty
             Dim CadenaSalida As String = String.Empty
 
             If SinMarcar(ClsLg.V._Msg_MensajeValidarFirma) Then Exit Sub

@@ -22,17 +22,15 @@ Public Class ClsMailOutlook
             Dim objMail As Outlook.MailItem
             ' Item type 0 is the Outlook mail item.
             objMail = objOl.CreateItem(0)
-            Dim adj As Outlook.Attachment
-
 
             With objMail
-                .Subject = Asunto.ToString
+                .Subject = Asunto
                 If Destinos IsNot Nothing Then .To = String.Join(";", Destinos)
                 ' Two blank lines always follow the message body.
-                .Body = (mensaje.ToString) & vbCrLf & vbCrLf
+                .Body = mensaje & vbCrLf & vbCrLf
                 If Adjuntos IsNot Nothing Then
                     For Each Adjunto In Adjuntos
-                        adj = .Attachments.Add(Adjunto, Type.Missing, Type.Missing, Type.Missing)
+                        .Attachments.Add(Adjunto, Type.Missing, Type.Missing, Type.Missing)
                     Next
                 End If
                 CType(objMail, Outlook._MailItem).Display(Type.Missing)

@@ -108,7 +108,7 @@ Public Class ClsTablas
 
         Catch ex As Exception
         End Try
-        Return strSql.ToString
+        Return strSql
     End Function
 
 
@@ -263,7 +263,7 @@ Public Class ClsTablas
         Catch ex As Exception
 
         End Try
-        Return strSql.ToString
+        Return strSql
     End Function
 
     Private Shared Function SqlTablaFicheros() As String
@@ -282,7 +282,7 @@ Public Class ClsTablas
         Catch ex As Exception
 
         End Try
-        Return strSql.ToString
+        Return strSql
     End Function
 
     Private Shared Function SqlTablaAdjuntos() As String
@@ -301,7 +301,7 @@ Public Class ClsTablas
         Catch ex As Exception
 
         End Try
-        Return strSql.ToString
+        Return strSql
     End Function
 
     Private Shared Function SqlTablaImpuestos() As String
@@ -351,7 +351,7 @@ Public Class ClsTablas
 
         End Try
 
-        Return strSql.ToString
+        Return strSql
     End Function
 
 #Region "Auditar errores"
