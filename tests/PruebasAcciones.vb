@@ -1,8 +1,7 @@
 Imports ClosedXML.Excel
 
 ''' <summary>
-''' The list and viewer buttons (jobs 7, 8, 11 to 15, 17, 18) on the sample file, with the
-''' invoices checked as a user checks them.
+''' The list and viewer buttons on the sample file, with the invoices checked as a user checks them.
 ''' </summary>
 Public Class PruebasAcciones
 

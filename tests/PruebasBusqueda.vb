@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Search, clearing, selecting and previewing, checking whole lists, sorting, dates and resizing
-''' (jobs 3, 4, 6, 9, 16, 20) on the sample conservation file.
+''' on the sample conservation file.
 ''' </summary>
 Public Class PruebasBusqueda
 

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Start, opening conservation files, new process, removing opened files and closing (jobs 1, 2,
-''' 5, 10, 19), through the program's own form against the SqlLocalDB stand-in.
+''' Start, opening conservation files, new process, removing opened files and closing, through the
+''' program's own form against the SqlLocalDB stand-in.
 ''' </summary>
 Public Class PruebasCarga
 

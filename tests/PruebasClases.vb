@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports System.Threading
 
 ''' <summary>
-''' Rules and error paths of the library classes the jobs rest on: conversions to SQL text, the
+''' Rules and error paths of the library classes that the form relies on: conversions to SQL text, the
 ''' signature check, reading LibroRegistro.xml, extraction, working folders and the connection.
 ''' </summary>
 Public Class PruebasClases
