@@ -44,11 +44,11 @@ Partial Public Class FrmExplorador
 
 #Region " Añadir o quitar de Seleccionados"
 
-    Private Sub BtnSelTodosQuitar_Click_1(sender As Object, e As EventArgs) Handles BtnSelTodosQuitar.Click
+    Private Sub BtnSelTodosQuitar_Click(sender As Object, e As EventArgs) Handles BtnSelTodosQuitar.Click
         SeleccionarTodosQuitar()
     End Sub
 
-    Private Sub BtnDesSelTodosQuitar_Click_1(sender As Object, e As EventArgs) Handles BtnDesSelTodosQuitar.Click
+    Private Sub BtnDesSelTodosQuitar_Click(sender As Object, e As EventArgs) Handles BtnDesSelTodosQuitar.Click
         DeseleccionarTodosQuitar()
     End Sub
     Private Sub BtnQuitarSeleccion_Click(sender As Object, e As EventArgs) Handles BtnQuitarSeleccion.Click
@@ -114,7 +114,7 @@ Partial Public Class FrmExplorador
 #End Region
 
 #Region "Funciones del Visor GdViewer"
-    Private Sub GdViewer_Load_1(sender As Object, e As EventArgs) Handles GdViewer.Load
+    Private Sub GdViewer_Load(sender As Object, e As EventArgs) Handles GdViewer.Load
 
     End Sub
 

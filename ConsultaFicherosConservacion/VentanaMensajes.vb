@@ -8,7 +8,7 @@ Public Class VentanaMensajes
     ''' Hides the form instead of closing it, so the instance and its text remain. The dialog result
     ''' ends ShowDialog first, so the windows it disabled are enabled again.
     ''' </summary>
-    Private Sub btnAceptar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCerrar.Click
+    Private Sub btnCerrar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCerrar.Click
         Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub
