@@ -65,7 +65,7 @@ Partial Public Class FrmExplorador
         Select Case DirectCast(sender, Button).Name
             Case "BtnSel" : SeleccionarTodos()
             Case "BtnNotSel" : DeseleccionarTodos()
-            Case "BtnGrabar" : GrabarFacturarAdjuntos()
+            Case "BtnGrabar" : GrabarFacturasAdjuntos()
             Case "BtnEnviar" : EnviarAdjuntos()
             Case "BtnExportar" : Exportar()
             Case "BtnFirma" : ValidarFirmasXml()

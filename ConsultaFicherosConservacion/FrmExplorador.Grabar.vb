@@ -9,7 +9,7 @@ Partial Public Class FrmExplorador
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function GrabarFacturarAdjuntos() As Boolean
+    Private Function GrabarFacturasAdjuntos() As Boolean
         Dim Result As Boolean = False
         Try
 

@@ -20,7 +20,7 @@ Partial Public Class FrmExplorador
     Private Function ProcesarFichero(Ruta As String) As Boolean
         ClsLog.Notificacion("Abrir Fichero Conservación", Ruta)
         _Identificador = ClsProceso.IdProcesoNuevo()
-        Dim Prm As New StringBuilder
+        Dim UltimoPaso As New StringBuilder
         Dim Moneda As New ClsMoneda
         Dim Factura As New ClsFactura
         Dim Impuesto As New ClsImpuesto
@@ -47,15 +47,15 @@ Partial Public Class FrmExplorador
                 ClsLog.Notificacion("Fichero no copiado al directorio de trabajo", FacturaValida)
                 Throw New Exception(_translator.Traduce(ClsLg.V._Error_CopiarFichero))
             End If
-            Centinela(Prm, "PF001")
+            Centinela(UltimoPaso, "PF001")
             If (Not (RutaProceso.Length() > _DirectorioTemp.Length())) Then
                 Throw New Exception(_translator.Traduce(ClsLg.V._Error_RutaProcesoRutaDirectorio))
             End If
-            Centinela(Prm, "PF002")
+            Centinela(UltimoPaso, "PF002")
             If (Not ClsDirectorios.AgregarDirectorioTrabajo(RutaProceso)) Then
                 Throw New Exception(_translator.Traduce(ClsLg.V._Error_AgregarRutaDirectorio))
             End If
-            Centinela(Prm, "PF003")
+            Centinela(UltimoPaso, "PF003")
             ClsLog.Notificacion("Directorio Temporal", _DirectorioTemp)
             ClsLog.Notificacion("Ruta Proceso", RutaProceso)
             Mensaje("Preparando Descompresión...")
@@ -67,17 +67,17 @@ Partial Public Class FrmExplorador
                 ClsLog.Notificacion("Error de Extración", RutaFichero, RutaProceso)
                 Throw New Exception(_translator.Traduce(ClsLg.V._Error_DescomprimirDirectorio))
             End If
-            Centinela(Prm, "PF004")
+            Centinela(UltimoPaso, "PF004")
             If (Not ClsValidarFirma.ValidarFirma(DatosExpediente, Firma)) Then
                 Throw New Exception(Firma)
             End If
             ClsLog.Notificacion("Validación de Firma", True)
-            Centinela(Prm, "PF005")
+            Centinela(UltimoPaso, "PF005")
             If (Not ClsDescerializar.DeserializarFichero(Facturas, DatosExpediente)) Then
                 Throw New Exception(_translator.Traduce(ClsLg.V._Error_Descerializar))
             End If
             ClsLog.Notificacion("Descerializar Fichero", True)
-            Centinela(Prm, "PF006")
+            Centinela(UltimoPaso, "PF006")
             ClsLog.Notificacion("Inicio de Proceso - Carga de Facturas", True)
 
             For Each Item As FacturasFactura In Facturas.Factura
@@ -251,7 +251,7 @@ Partial Public Class FrmExplorador
                         Throw New Exception(_translator.Traduce(ClsLg.V._Error_ActualizarBaseImponible))
                     End If
                 End If
-                Centinela(Prm, "PF007")
+                Centinela(UltimoPaso, "PF007")
 
                 If (Item.Moneda IsNot Nothing) Then
 
@@ -318,15 +318,15 @@ Partial Public Class FrmExplorador
                     Throw New Exception(_translator.Traduce(ClsLg.V._Error_InsertarAdjuntos))
                 End Try
             Next
-            Centinela(Prm, "PF008")
+            Centinela(UltimoPaso, "PF008")
             AgregarFicheroAbierto(NombreFichero, RutaProceso, _Identificador)
-            Centinela(Prm, "PF009")
+            Centinela(UltimoPaso, "PF009")
             LogFicherosOk.Notificacion("*" & Space(1) & NombreFichero)
             For Each Msg In Firma.Split(",")
                 LogFicherosOk.Notificacion(LTrim(Trim(Msg)))
             Next
             LogFicherosOk.Notificacion(vbCrLf)
-            Centinela(Prm, "PF009")
+            Centinela(UltimoPaso, "PF009")
             ClsLog.Notificacion("Fin de Proceso - Carga de Facturas", True)
             Facturas = Nothing
             NombreFichero = Nothing
@@ -336,9 +336,9 @@ Partial Public Class FrmExplorador
             Return True
         Catch ex As Exception
             If Not IsNothing(AccesoDatos.UltimoError) Then
-                ClsLog.Notificacion(vbCr, NombreFichero, Prm.ToString, ex.TargetSite.Name, ex.Source, ex.Message, vbCr, vbCr, AccesoDatos.UltimoError)
+                ClsLog.Notificacion(vbCr, NombreFichero, UltimoPaso.ToString, ex.TargetSite.Name, ex.Source, ex.Message, vbCr, vbCr, AccesoDatos.UltimoError)
             Else
-                ClsLog.Notificacion(vbCr, NombreFichero, Prm.ToString, ex.TargetSite.Name, ex.Source, ex.Message, vbCr, vbCr)
+                ClsLog.Notificacion(vbCr, NombreFichero, UltimoPaso.ToString, ex.TargetSite.Name, ex.Source, ex.Message, vbCr, vbCr)
             End If
 
             Call ClsTablas.BorrarDatosProceso(_Identificador)
@@ -354,7 +354,7 @@ Partial Public Class FrmExplorador
             Factura = Nothing
             Impuesto = Nothing
             Facturas = Nothing
-            Prm = Nothing
+            UltimoPaso = Nothing
             Return False
         End Try
     End Function

@@ -30,7 +30,6 @@ Public Class ClsValidarFirma
         Try
             Dim i As Integer
             Dim bolFirmas As Boolean = False
-            Dim bolSeleccionadas As Boolean = False
             Dim RutaDocumento As String = String.Empty
             Dim Nombre As String = String.Empty
             Dim extension As String = String.Empty
@@ -47,7 +46,6 @@ Public Class ClsValidarFirma
                         ' than four characters throws, which ends the loop with False.
                         extension = RutaDocumento.Substring(RutaDocumento.Length - 4).ToLower
                         If extension = _Config_ExtensionXML Then
-                            bolSeleccionadas = True
                             bolFirmas = ValidarFirma(RutaDocumento, mensajefirma)
                             If Len(Trim(mensajefirma)) > 0 Then
                                 ' The subject's comma-separated parts are shown one per line.
@@ -107,9 +105,9 @@ Public Class ClsValidarFirma
             xmlDom.Load(Documento)
 
             'leemos los datos
-            Dim fac As XmlNodeList = xmlDom.GetElementsByTagName("X509Certificate")
-            If fac.Count > 0 Then
-                elemento = CType(fac(0), XmlElement)
+            Dim certificados As XmlNodeList = xmlDom.GetElementsByTagName("X509Certificate")
+            If certificados.Count > 0 Then
+                elemento = CType(certificados(0), XmlElement)
             End If
             Dim ds As XmlNodeList = xmlDom.GetElementsByTagName("ds:X509Certificate")
 
