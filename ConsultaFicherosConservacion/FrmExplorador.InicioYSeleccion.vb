@@ -107,7 +107,6 @@ Partial Public Class FrmExplorador
             ' Directorios
             If Directory.GetDirectories(_DirectorioTemp).Count > 0 Or My.Computer.FileSystem.GetFiles(_DirectorioTemp, FileIO.SearchOption.SearchTopLevelOnly, "*.zip").Count > 0 Then
                 For Each directorio As String In Directory.GetDirectories(_DirectorioTemp)
-                    nombreDirectorio = String.Empty
                     nombreDirectorio = UCase(directorio)
                     If nombreDirectorio.Contains(UCase(_DirectorioTemp)) And nombreDirectorio.Contains(UCase(_Config_AppNombre)) And Len(_DirectorioTemp) > 15 Then
                         Directory.Delete(directorio, True)
@@ -115,7 +114,6 @@ Partial Public Class FrmExplorador
                 Next
                 ' Ficheros Zip
                 For Each archivo As String In My.Computer.FileSystem.GetFiles(_DirectorioTemp, FileIO.SearchOption.SearchTopLevelOnly, "*.zip")
-                    nombreDirectorio = String.Empty
                     nombreDirectorio = UCase(archivo)
                     If nombreDirectorio.Contains(UCase(_DirectorioTemp)) And nombreDirectorio.Contains(UCase(_Config_AppNombre)) And Len(_DirectorioTemp) > 15 Then
                         System.IO.File.Delete(archivo)
@@ -166,7 +164,6 @@ Partial Public Class FrmExplorador
             ClsProceso = New ClsProceso
             ClsDirectorios = New ClsDirectorios
             LogFicherosOk = New ClsNotificaciones
-            LogFicherosErrores = New ClsNotificaciones
             ClsLog.FormatoSalida = ClsNotificaciones.TipoSalida.Edas
             LogFicherosOk.FormatoSalida = ClsNotificaciones.TipoSalida.Normal
             LogFicherosErrores.FormatoSalida = ClsNotificaciones.TipoSalida.Normal

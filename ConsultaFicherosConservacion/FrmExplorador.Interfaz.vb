@@ -414,8 +414,6 @@ Partial Public Class FrmExplorador
 
         Try
             For i As Integer = 0 To LvFicherosAbiertos.Items.Count - 1
-                iRecorre = 0
-
                 ' Within one row the order is data, then folder, then the visible row. If either
                 ' deletion throws, the row stays listed and the catch ends the whole loop.
                 For iRecorre = 0 To LvFicherosAbiertos.Items.Count - 1

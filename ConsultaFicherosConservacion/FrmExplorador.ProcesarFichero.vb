@@ -353,7 +353,6 @@ Partial Public Class FrmExplorador
             Facturas = Nothing
             Factura = Nothing
             Impuesto = Nothing
-            Facturas = Nothing
             UltimoPaso = Nothing
             Return False
         End Try

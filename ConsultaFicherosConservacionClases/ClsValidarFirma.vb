@@ -123,19 +123,12 @@ Public Class ClsValidarFirma
                 Dim Certificado As New X509Certificate2(FromBase64String(elemento.InnerXml))
                 resultado = LTrim(Trim(Certificado.Subject))
 
-
-                msg = String.Empty
-
                 If valfirma.CheckFirma(Documento) Then
-                    msg = String.Empty
-
                     msg = UCase(_Msg_FirmaDigitalAceptada) & vbCrLf
 
                     resultado = msg & Certificado.Subject
                     ValidarFirma = True
                 Else
-                    msg = String.Empty
-
                     msg = UCase(_Msg_FirmaDigitalRechazada) & vbCrLf
 
                     resultado = msg & String.Empty
