@@ -25,9 +25,7 @@ Partial Public Class FrmExplorador
 
             Dim EstadoDialogo As DialogResult
 
-            If LvFacturas.CheckedItems.Count = 0 Then
-                EstadoInterfaz(EstadosInterfaz.BusquedaOff)
-                MsgBox(_translator.Traduce(ClsLg.V._Msg_MensajeGrabar), MsgBoxStyle.Information)
+            If SinMarcar(ClsLg.V._Msg_MensajeGrabar) Then
                 Return False
 
 
