@@ -84,7 +84,6 @@ Partial Public Class FrmExplorador
 
             '' Cosumimos la consulta
             intFila = 4
-            intColumna = 2
             ' Each pass of For Each moves the reader to its next row, and dtrFacturas(...) reads
             ' the fields of that current row. The first data row lands in row 5, under the header
             ' in row 4.

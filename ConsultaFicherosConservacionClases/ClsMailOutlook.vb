@@ -7,8 +7,8 @@ Public Class ClsMailOutlook
 
 
     ''' <summary>
-    ''' Opens an Outlook mail draft with the given recipients, subject, body and attachments. The draft is only
-    ''' shown to the user and never sent from here. Any exception returns False.
+    ''' Opens an Outlook mail draft with the given recipients, subject, body and attachments. The
+    ''' draft is only shown to the user and never sent from here. Any exception returns False.
     ''' </summary>
     Public Function EnviarEmail(Adjuntos As List(Of String), Optional Destinos As List(Of String) = Nothing,
                                 Optional Asunto As String = "", Optional mensaje As String = "", Optional Display As Boolean = False) As Boolean
