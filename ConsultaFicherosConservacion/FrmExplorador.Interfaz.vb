@@ -373,6 +373,7 @@ Partial Public Class FrmExplorador
             cboIvas2.Text = Nothing
 
             TxtFactura0.Text = Nothing
+            txtFactura1.Text = Nothing
             txtNumero.Text = Nothing
             txtCif.Text = Nothing
             txtNArchivo.Text = Nothing

@@ -114,6 +114,7 @@ Public Class PruebasBusqueda
         Try
             Buscar(f, Sub(x)
                           Poner(x, "txtNumero", "A-001")
+                          Poner(x, "txtFactura1", "83.2")
                           Poner(x, "cboMoneda", "USD")
                           Fecha(x, "TxtEmision1", #1/1/2024#)
                           Marcar(x, "lvwProveedores", "Papeleria Garcia")
@@ -121,6 +122,7 @@ Public Class PruebasBusqueda
             Ctl(Of TabControl)(f, "tabResultados").SelectTab(0)
             Pulsar(f, "btnLimpiarCamposBusqueda")
             Assert.Equal("", Ctl(Of TextBox)(f, "txtNumero").Text)
+            Assert.Equal("", Ctl(Of TextBox)(f, "txtFactura1").Text)
             Assert.Equal("", Ctl(Of ComboBox)(f, "cboMoneda").Text)
             Assert.Equal(" ", Ctl(Of DateTimePicker)(f, "TxtEmision1").CustomFormat)
             Assert.Empty(Ctl(Of ListView)(f, "lvwProveedores").CheckedItems)
