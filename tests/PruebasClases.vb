@@ -2,8 +2,9 @@ Imports System.Globalization
 Imports System.Threading
 
 ''' <summary>
-''' Rules and error paths of the library classes that the form relies on: conversions to SQL text, the
-''' signature check, reading LibroRegistro.xml, extraction, working folders and the connection.
+''' Rules and error paths of the library classes that the form relies on: conversions to SQL
+''' text, the signature check, reading LibroRegistro.xml, extraction, working folders and the
+''' connection.
 ''' </summary>
 Public Class PruebasClases
 
